@@ -277,7 +277,7 @@ Public Class frmDiagnostics
         grdDiagnostics.Rows.Add(aRow)
         grdDiagnostics.Rows(grdDiagnostics.RowCount - 1).Height = 18
         Dim s As String = ""
-        For Each val In aRow
+        For Each val As String In aRow
             If s.Length > 0 Then s = s & ","
             s = s & sQ & val & sQ
         Next

@@ -616,14 +616,14 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private ClipName As String = ""
+    Friend ClipName As String = ""
     Private ClipDevRef As String = " " ' need all fields to be longer than empty string and maybe shorter than "
 
     Private ShuttingDown As Boolean = False
 
     Private WithEvents TTonReset As New ToolTip
     Private WithEvents TTonSave As New ToolTip
-    Private WithEvents TTonEventCopy As New ToolTip
+    Friend WithEvents TTonEventCopy As New ToolTip
 
 
 End Class
