@@ -21,7 +21,7 @@ Partial Public Class frmMain
         Dim sValue As String
         Dim sList$()
         sList = sResponse.Split(Convert.ToChar(","))
-        sValue = sList(2).Substring(6)
+        sValue = sList(3).Substring(6)
         Dim sReturn As String = sValue.Substring(0, sValue.Length)
         Dim intReturn = CInt(sReturn)
         Return intReturn
@@ -556,7 +556,7 @@ Partial Public Class frmMain
         Dim objHead As HtmlElement
         Dim objDocument As HtmlDocument = webDevString.Document
         ' The loaded page must contain an element with id MainDiv, otherwise nothing is displayed.
-        objHead = objDocument.GetElementById("MainDiv")
+        objHead = objDocument?.GetElementById("MainDiv")
         If objHead Is Nothing Then
             Log("UpdateStringDisplay failed to locate MainDiv", False, ELogType.Info)
             Return

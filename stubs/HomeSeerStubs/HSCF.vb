@@ -36,6 +36,8 @@ Namespace HSCF.Communication.ScsServices.Client
     End Interface
 
     Public NotInheritable Class ScsServiceClientBuilder
+        Friend Shared ChannelRegistered As Boolean
+
         Public Shared Function CreateClient(Of T)(endPoint As Scs.Communication.EndPoints.Tcp.ScsTcpEndPoint, clientObject As Object) As IScsServiceClient(Of T)
             Return New RemotingServiceClient(Of T)(endPoint)
         End Function
@@ -44,7 +46,6 @@ Namespace HSCF.Communication.ScsServices.Client
     Friend Class RemotingServiceClient(Of T)
         Implements IScsServiceClient(Of T)
 
-        Private Shared ChannelRegistered As Boolean
         Private ReadOnly EndPoint As Scs.Communication.EndPoints.Tcp.ScsTcpEndPoint
         Private State As Scs.Communication.CommunicationStates
         Private Proxy As T
@@ -73,9 +74,9 @@ Namespace HSCF.Communication.ScsServices.Client
                 probe.Connect(EndPoint.IpAddress, EndPoint.TcpPort)
             End Using
             SyncLock GetType(ScsServiceClientBuilder)
-                If Not ChannelRegistered Then
+                If Not ScsServiceClientBuilder.ChannelRegistered Then
                     ChannelServices.RegisterChannel(New TcpClientChannel(), False)
-                    ChannelRegistered = True
+                    ScsServiceClientBuilder.ChannelRegistered = True
                 End If
             End SyncLock
             Proxy = CType(Activator.GetObject(GetType(T), "tcp://" & EndPoint.IpAddress & ":" & EndPoint.TcpPort & "/" & GetType(T).Name), T)
