@@ -393,7 +393,7 @@ Partial Public Class frmMain
                     ' check above.
                     grdStatusGraphics.ClearSelection()
                     grdStatusGraphics.Rows(0).Selected = False
-                    grdStatusGraphics.FirstDisplayedCell = Nothing
+                    grdStatusGraphics.CurrentCell = Nothing
 
                 End If
 

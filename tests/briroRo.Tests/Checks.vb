@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports briroRo
 
 ''' <summary>What the tests read and do in the program, run on its UI thread (see ProgramRun).</summary>
@@ -8,16 +9,70 @@ Public Module Checks
         End Get
     End Property
 
+    ''' <summary>A control of the main or the grid window, by name.</summary>
+    Private Function Find(name As String) As Control
+        Return Main.Controls.Find(name, True).Concat(Globals.GridFormInstance.Controls.Find(name, True)).First()
+    End Function
+
+    Private Sub Raise(target As Object, method As String, e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+    End Sub
+
     Public Function StartupShown() As Boolean
         Return Main.Visible AndAlso Not Main.tmrStartup.Enabled
+    End Function
+
+    Public Function Started() As Boolean
+        Return Not Globals.ProgramStartingUp
     End Function
 
     Public Function SelectedTab() As String
         Return Main.tabctrlDeviceInfo.SelectedTab.Name
     End Function
 
-    Public Function ConnectErrorShown() As Boolean
-        Return Main.txtConnectError.Visible
+    Public Function Visible(name As String) As Boolean
+        Return Find(name).Visible
+    End Function
+
+    Public Function Text(name As String) As String
+        Return Find(name).Text
+    End Function
+
+    Public Function Rows(grid As String) As Integer
+        Return CType(Find(grid), DataGridView).Rows.Count
+    End Function
+
+    ''' <summary>A grid's row as text: its cells' values joined by "|".</summary>
+    Public Function Row(grid As String, index As Integer) As String
+        Return String.Join("|", CType(Find(grid), DataGridView).Rows(index).Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.Value)))
+    End Function
+
+    ''' <summary>A list box's items joined by "|".</summary>
+    Public Function Items(list As String) As String
+        Return String.Join("|", CType(Find(list), ListBox).Items.Cast(Of Object))
+    End Function
+
+    ''' <summary>Clicks a cell as a user does (both cell click events).</summary>
+    Public Sub ClickCell(grid As String, rowIndex As Integer, column As Integer)
+        Dim view As DataGridView = CType(Find(grid), DataGridView)
+        view.ClearSelection()
+        view.Rows(rowIndex).Selected = True
+        Raise(view, "OnCellClick", New DataGridViewCellEventArgs(column, rowIndex))
+        Raise(view, "OnCellContentClick", New DataGridViewCellEventArgs(column, rowIndex))
+    End Sub
+
+    ''' <summary>Clicks the device grid's row of a ref.</summary>
+    Public Sub ClickDevice(ref As Integer)
+        Dim view As DataGridView = Globals.GridFormInstance.grdDevices
+        ClickCell(view.Name, view.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(3).Value) = ref).Index, 2)
+    End Sub
+
+    Public Sub Click(name As String)
+        Raise(Find(name), "OnClick", EventArgs.Empty)
+    End Sub
+
+    Public Function JsonLogging() As Boolean
+        Return Globals.JsonEnabled AndAlso Main.tmrJson.Enabled
     End Function
 
     Public Sub CloseProgram()

@@ -3,7 +3,7 @@ Imports System.Threading
 ''' <summary>
 ''' Starts briroRo.exe as the program starts itself (its Main, My.Application, frmMain's default
 ''' instance), in an AppDomain of its own so that its module state and forms are fresh, with its
-''' settings taken from a config file that this run writes and its files kept in a folder of its own.
+''' settings set before it starts and its files kept in a folder of its own.
 ''' Checks run inside that AppDomain on the program's UI thread through Agent.
 ''' </summary>
 Public NotInheritable Class ProgramRun
@@ -20,12 +20,9 @@ Public NotInheritable Class ProgramRun
             Environment.SetEnvironmentVariable(folder, Path.Combine(Home, folder))
             Directory.CreateDirectory(Path.Combine(Home, folder))
         Next
-        Dim config As String = Path.Combine(Home, "briroRo.exe.config")
-        File.WriteAllText(config, "<?xml version=""1.0""?><configuration><configSections><sectionGroup name=""userSettings"" type=""System.Configuration.UserSettingsGroup, System""><section name=""briroRo.My.MySettings"" type=""System.Configuration.ClientSettingsSection, System"" /></sectionGroup></configSections><userSettings><briroRo.My.MySettings>" &
-            String.Concat(settings.Select(Function(s) "<setting name=""" & s.Key & """ serializeAs=""String""><value>" & Security.SecurityElement.Escape(s.Value) & "</value></setting>")) &
-            "</briroRo.My.MySettings></userSettings></configuration>")
-        Domain = AppDomain.CreateDomain("briroRo", Nothing, New AppDomainSetup With {.ApplicationBase = dir, .ConfigurationFile = config})
+        Domain = AppDomain.CreateDomain("briroRo", Nothing, New AppDomainSetup With {.ApplicationBase = dir, .ConfigurationFile = Path.Combine(dir, "briroRo.exe.config")})
         Agent = CType(Domain.CreateInstanceAndUnwrap(GetType(Agent).Assembly.FullName, GetType(Agent).FullName), Agent)
+        Agent.Prepare(settings)
         Dim program As New Thread(Sub() Domain.ExecuteAssembly(Path.Combine(dir, "briroRo.exe"), args))
         program.SetApartmentState(ApartmentState.STA)
         program.IsBackground = True
@@ -35,6 +32,16 @@ Public NotInheritable Class ProgramRun
     ''' <summary>Runs the Shared function Checks.name (no arguments) on the program's UI thread; its result as text.</summary>
     Public Function [Call](name As String, ParamArray args As Object()) As String
         Return Agent.Call(name, args)
+    End Function
+
+    ''' <summary>The answers for the next message boxes (OK for any beyond them).</summary>
+    Public Sub Answer(ParamArray results As DialogResult())
+        Agent.Answer(results)
+    End Sub
+
+    ''' <summary>The texts of the message boxes shown since the last time this was asked.</summary>
+    Public Function Dialogs() As String()
+        Return Agent.TakeDialogs()
     End Function
 
     ''' <summary>Waits until Checks.name answers "True".</summary>
@@ -49,10 +56,8 @@ Public NotInheritable Class ProgramRun
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
             Agent.Call(NameOf(Checks.CloseProgram), {})
-        Catch
-        End Try
-        Try
             AppDomain.Unload(Domain)
+            Directory.Delete(Home, True)
         Catch
         End Try
     End Sub
@@ -62,14 +67,52 @@ End Class
 Public Class Agent
     Inherits MarshalByRefObject
 
+    ''' <summary>Gives the program's settings these values (each converted to its setting's type).</summary>
+    Public Sub Prepare(settings As Dictionary(Of String, String))
+        For Each setting In settings
+            Global.briroRo.My.Settings(setting.Key) = Convert.ChangeType(setting.Value, Global.briroRo.My.Settings.Properties(setting.Key).PropertyType)
+        Next
+        Global.briroRo.My.Settings.Save()
+    End Sub
+
+    ''' <summary>The texts of the message boxes that the program showed, in order.</summary>
+    Private ReadOnly Dialogs As New List(Of String)
+    ''' <summary>How the next message boxes are answered; OK when empty.</summary>
+    Private ReadOnly Answers As New Queue(Of DialogResult)
+
+    Public Sub Answer(results As DialogResult())
+        Array.ForEach(results, AddressOf Answers.Enqueue)
+    End Sub
+
+    Public Function TakeDialogs() As String()
+        Dim taken As String() = Dialogs.ToArray()
+        Dialogs.Clear()
+        Return taken
+    End Function
+
     Public Function [Call](name As String, args As Object()) As String
         Dim method = GetType(Checks).GetMethod(name)
         Dim form As Form = Global.briroRo.Globals.MainFormInstance
         If form Is Nothing OrElse Not form.IsHandleCreated Then
             Return If(method.ReturnType Is GetType(Boolean), "False", Nothing)
         End If
-        Return Convert.ToString(form.Invoke(Function() method.Invoke(Nothing, args)))
+        Dim pending As IAsyncResult = form.BeginInvoke(New Func(Of Object)(Function() method.Invoke(Nothing, args)))
+        Do Until pending.AsyncWaitHandle.WaitOne(100)
+            AnswerMessageBox()
+        Loop
+        Return Convert.ToString(form.EndInvoke(pending))
     End Function
+
+    ''' <summary>Closes an open message box with the next answer, keeping its text.</summary>
+    Private Sub AnswerMessageBox()
+        Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+        If box Is Nothing Then Return
+        box.Invoke(Sub()
+                       If box.IsDisposed OrElse box.DialogResult <> DialogResult.None Then Return
+                       Dialogs.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                       box.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+                   End Sub)
+    End Sub
 
     Public Overrides Function InitializeLifetimeService() As Object
         Return Nothing

@@ -1,0 +1,43 @@
+Imports System.Diagnostics
+
+''' <summary>Runs the stand-in HomeSeer server on a copy of its sample data, and keeps what it prints.</summary>
+Public NotInheritable Class ServerRun
+    Implements IDisposable
+
+    Public ReadOnly DataFile As String = Path.Combine(Path.GetTempPath(), "briroRo-sample-" & Guid.NewGuid().ToString("N") & ".xml")
+    Private ReadOnly Server As Process
+    Private ReadOnly Output As New List(Of String)
+
+    Public Sub New()
+        Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ServerRun).Assembly.CodeBase).LocalPath)
+        File.Copy(Path.Combine(dir, "sample.xml"), DataFile)
+        Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "HsServer.exe") & """ """ & DataFile & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        AddHandler Server.OutputDataReceived, Sub(s, e)
+                                                  SyncLock Output
+                                                      If e.Data IsNot Nothing Then Output.Add(e.Data)
+                                                  End SyncLock
+                                              End Sub
+        Server.BeginOutputReadLine()
+        WaitFor("HomeSeer stand-in ready")
+    End Sub
+
+    ''' <summary>Waits until the server has printed a line that starts with text; that line.</summary>
+    Public Function WaitFor(text As String, Optional seconds As Integer = 20) As String
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do
+            SyncLock Output
+                Dim line As String = Output.FirstOrDefault(Function(l) l.StartsWith(text))
+                If line IsNot Nothing Then Return line
+            End SyncLock
+            If Date.Now > until Then Throw New TimeoutException("server never printed " & text)
+            Threading.Thread.Sleep(100)
+        Loop
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Kill()
+        Server.WaitForExit()
+        File.Delete(DataFile)
+    End Sub
+End Class
