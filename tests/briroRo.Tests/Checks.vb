@@ -71,6 +71,30 @@ Public Module Checks
         Raise(Find(name), "OnClick", EventArgs.Empty)
     End Sub
 
+    Public Sub SelectIndex(combo As String, index As Integer)
+        CType(Find(combo), ComboBox).SelectedIndex = index
+    End Sub
+
+    Public Sub SetText(name As String, value As String)
+        Find(name).Text = value
+    End Sub
+
+    Public Sub SetSetting(name As String, value As String)
+        Global.briroRo.My.Settings(name) = Convert.ChangeType(value, Global.briroRo.My.Settings.Properties(name).PropertyType)
+    End Sub
+
+    Public Function Setting(name As String) As String
+        Return Convert.ToString(Global.briroRo.My.Settings(name))
+    End Function
+
+    Public Function ClipboardText() As String
+        Return Clipboard.GetText()
+    End Function
+
+    Public Function Warnings() As String
+        Return Globals.WarningMessage
+    End Function
+
     Public Function JsonLogging() As Boolean
         Return Globals.JsonEnabled AndAlso Main.tmrJson.Enabled
     End Function

@@ -69,8 +69,8 @@ Public Class Agent
 
     ''' <summary>Gives the program's settings these values (each converted to its setting's type).</summary>
     Public Sub Prepare(settings As Dictionary(Of String, String))
-        For Each setting In settings
-            Global.briroRo.My.Settings(setting.Key) = Convert.ChangeType(setting.Value, Global.briroRo.My.Settings.Properties(setting.Key).PropertyType)
+        For Each pair In settings
+            Global.briroRo.My.Settings(pair.Key) = Convert.ChangeType(pair.Value, Global.briroRo.My.Settings.Properties(pair.Key).PropertyType)
         Next
         Global.briroRo.My.Settings.Save()
     End Sub

@@ -12,7 +12,7 @@ Public NotInheritable Class ServerRun
         Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ServerRun).Assembly.CodeBase).LocalPath)
         File.Copy(Path.Combine(dir, "sample.xml"), DataFile)
         Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "HsServer.exe") & """ """ & DataFile & """") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True})
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         AddHandler Server.OutputDataReceived, Sub(s, e)
                                                   SyncLock Output
                                                       If e.Data IsNot Nothing Then Output.Add(e.Data)
