@@ -12,6 +12,7 @@ Public NotInheritable Class ProgramRun
     Public ReadOnly Home As String = Path.Combine(Path.GetTempPath(), "briroRo-test-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Domain As AppDomain
     Private ReadOnly Agent As Agent
+    Private ReadOnly Program As Thread
 
     Public Sub New(settings As Dictionary(Of String, String), ParamArray args As String())
         Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ProgramRun).Assembly.CodeBase).LocalPath)
@@ -23,7 +24,12 @@ Public NotInheritable Class ProgramRun
         Domain = AppDomain.CreateDomain("briroRo", Nothing, New AppDomainSetup With {.ApplicationBase = dir, .ConfigurationFile = Path.Combine(dir, "briroRo.exe.config")})
         Agent = CType(Domain.CreateInstanceAndUnwrap(GetType(Agent).Assembly.FullName, GetType(Agent).FullName), Agent)
         Agent.Prepare(settings)
-        Dim program As New Thread(Sub() Domain.ExecuteAssembly(Path.Combine(dir, "briroRo.exe"), args))
+        Program = New Thread(Sub()
+                                 Try
+                                     Domain.ExecuteAssembly(Path.Combine(dir, "briroRo.exe"), args)
+                                 Catch ex As AppDomainUnloadedException
+                                 End Try
+                             End Sub)
         program.SetApartmentState(ApartmentState.STA)
         program.IsBackground = True
         program.Start()
@@ -56,6 +62,7 @@ Public NotInheritable Class ProgramRun
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
             Agent.Call(NameOf(Checks.CloseProgram), {})
+            Program.Join(10000)
             AppDomain.Unload(Domain)
             Directory.Delete(Home, True)
         Catch
