@@ -101,6 +101,6 @@ Public Module Checks
 
     Public Sub CloseProgram()
         Globals.ProgramStartingUp = False
-        Main.Dispose()
+        Main.Close()
     End Sub
 End Module

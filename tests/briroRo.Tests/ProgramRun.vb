@@ -9,30 +9,40 @@ Imports System.Threading
 Public NotInheritable Class ProgramRun
     Implements IDisposable
 
-    Public ReadOnly Home As String = Path.Combine(Path.GetTempPath(), "briroRo-test-" & Guid.NewGuid().ToString("N"))
+    ''' <summary>The folder of this run's settings and files; a later run given the same one starts where this one ended.</summary>
+    Public ReadOnly Home As String
     Private ReadOnly Domain As AppDomain
     Private ReadOnly Agent As Agent
     Private ReadOnly Program As Thread
 
-    Public Sub New(settings As Dictionary(Of String, String), ParamArray args As String())
+    Public Sub New(settings As Dictionary(Of String, String), Optional home As String = Nothing)
+        Me.Home = If(home, NewHome())
         Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ProgramRun).Assembly.CodeBase).LocalPath)
-        Directory.CreateDirectory(Home)
-        For Each folder In {"XDG_DATA_HOME", "XDG_CONFIG_HOME", "XDG_DOCUMENTS_DIR", "XDG_DESKTOP_DIR"}
-            Environment.SetEnvironmentVariable(folder, Path.Combine(Home, folder))
-            Directory.CreateDirectory(Path.Combine(Home, folder))
-        Next
+        UseHome(Me.Home)
         Domain = AppDomain.CreateDomain("briroRo", Nothing, New AppDomainSetup With {.ApplicationBase = dir, .ConfigurationFile = Path.Combine(dir, "briroRo.exe.config")})
         Agent = CType(Domain.CreateInstanceAndUnwrap(GetType(Agent).Assembly.FullName, GetType(Agent).FullName), Agent)
         Agent.Prepare(settings)
         Program = New Thread(Sub()
                                  Try
-                                     Domain.ExecuteAssembly(Path.Combine(dir, "briroRo.exe"), args)
+                                     Domain.ExecuteAssembly(Path.Combine(dir, "briroRo.exe"))
                                  Catch ex As AppDomainUnloadedException
                                  End Try
                              End Sub)
         program.SetApartmentState(ApartmentState.STA)
         program.IsBackground = True
         program.Start()
+    End Sub
+
+    Public Shared Function NewHome() As String
+        Return Path.Combine(Path.GetTempPath(), "briroRo-test-" & Guid.NewGuid().ToString("N"))
+    End Function
+
+    ''' <summary>Points the program's user folders (settings, debug file, Documents, Desktop) into home.</summary>
+    Public Shared Sub UseHome(home As String)
+        For Each folder In {"XDG_DATA_HOME", "XDG_CONFIG_HOME", "XDG_DOCUMENTS_DIR", "XDG_DESKTOP_DIR"}
+            Environment.SetEnvironmentVariable(folder, Path.Combine(home, folder))
+            Directory.CreateDirectory(Path.Combine(home, folder))
+        Next
     End Sub
 
     ''' <summary>Runs the Shared function Checks.name (no arguments) on the program's UI thread; its result as text.</summary>
@@ -59,11 +69,19 @@ Public NotInheritable Class ProgramRun
         Loop
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    ''' <summary>Closes the program as a user does, leaving its home for a later run.</summary>
+    Public Sub [Stop]()
         Try
             Agent.Call(NameOf(Checks.CloseProgram), {})
             Program.Join(10000)
             AppDomain.Unload(Domain)
+        Catch
+        End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        [Stop]()
+        Try
             Directory.Delete(Home, True)
         Catch
         End Try

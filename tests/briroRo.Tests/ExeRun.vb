@@ -1,0 +1,68 @@
+Imports System.Diagnostics
+Imports System.Xml.Linq
+
+''' <summary>
+''' Runs briroRo.exe as its own process, for what only a process shows: its command line and its
+''' end. Its settings are set in its user.config, which a first start without them creates.
+''' </summary>
+Public NotInheritable Class ExeRun
+    Implements IDisposable
+
+    Public ReadOnly Home As String = ProgramRun.NewHome()
+    Private Exe As Process
+
+    Public Sub New(settings As Dictionary(Of String, String), ParamArray args As String())
+        ProgramRun.UseHome(Home)
+        Start()
+        Dim config As String = WaitForFile("user.config")
+        Exe.Kill()
+        Exe.WaitForExit()
+        Dim doc As XDocument = XDocument.Load(config)
+        For Each pair In settings
+            doc.Descendants("setting").First(Function(e) e.@name = pair.Key).Element("value").Value = pair.Value
+        Next
+        doc.Save(config)
+        Start(args)
+    End Sub
+
+    Private Sub Start(ParamArray args As String())
+        Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ExeRun).Assembly.CodeBase).LocalPath)
+        Exe = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "briroRo.exe") & """ " & String.Join(" ", args)) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Exe.BeginOutputReadLine()
+        Exe.BeginErrorReadLine()
+    End Sub
+
+    ''' <summary>Waits for a file of that name to appear in the run's home; its path.</summary>
+    Public Function WaitForFile(name As String, Optional seconds As Integer = 30) As String
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do
+            Dim found As String = Directory.GetFiles(Home, name, SearchOption.AllDirectories).FirstOrDefault()
+            If found IsNot Nothing Then Return found
+            If Date.Now > until Then Throw New TimeoutException("no " & name)
+            Threading.Thread.Sleep(200)
+        Loop
+    End Function
+
+    ''' <summary>Waits until the program's debug file holds a line containing text.</summary>
+    Public Sub WaitForLog(text As String, Optional seconds As Integer = 60)
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Dim debugFile As String = WaitForFile("galteRelDEBUG.txt")
+        Do Until ReadShared(debugFile).Contains(text)
+            If Date.Now > until Then Throw New TimeoutException("the debug file never said " & text)
+            Threading.Thread.Sleep(200)
+        Loop
+    End Sub
+
+    Private Shared Function ReadShared(file As String) As String
+        Using reader As New StreamReader(New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return reader.ReadToEnd()
+        End Using
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Exe.HasExited Then Exe.Kill()
+        Exe.WaitForExit()
+        Directory.Delete(Home, True)
+    End Sub
+End Class
