@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.Reflection
 Imports briroRo
 
@@ -67,6 +68,39 @@ Public Module Checks
         ClickCell(view.Name, view.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(3).Value) = ref).Index, 2)
     End Sub
 
+    Public Sub ClickHeader(grid As String, column As Integer)
+        Raise(Find(grid), "OnColumnHeaderMouseClick", New DataGridViewCellMouseEventArgs(column, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+    End Sub
+
+    Public Sub SetChecked(name As String, value As Boolean)
+        CType(Find(name), CheckBox).Checked = value
+    End Sub
+
+    Public Sub SelectItem(combo As String, item As String)
+        Dim box As ComboBox = CType(Find(combo), ComboBox)
+        box.SelectedIndex = box.FindStringExact(item)
+    End Sub
+
+    Public Sub SetCsvFolder(folder As String)
+        Main.dlgCsvFolder.SelectedPath = folder
+    End Sub
+
+    ''' <summary>The image in a grid cell: its width, 0 for none.</summary>
+    Public Function CellImageWidth(grid As String, rowIndex As Integer, column As Integer) As Integer
+        Dim image As Image = TryCast(CType(Find(grid), DataGridView).Rows(rowIndex).Cells(column).Value, Image)
+        Return If(image Is Nothing, 0, image.Width)
+    End Function
+
+    ''' <summary>The rows of a grid whose cell in the given column is drawn in red, joined by "|".</summary>
+    Public Function RedRows(grid As String, column As Integer) As String
+        Return String.Join("|", CType(Find(grid), DataGridView).Rows.Cast(Of DataGridViewRow).
+            Where(Function(r) r.Cells(column).Style.ForeColor = Color.Red).Select(Function(r) Convert.ToString(r.Cells(column).Value)))
+    End Function
+
+    Public Function CurrentDevRef() As Integer
+        Return Globals.CurrentDevRef
+    End Function
+
     Public Sub Click(name As String)
         Raise(Find(name), "OnClick", EventArgs.Empty)
     End Sub
@@ -100,7 +134,6 @@ Public Module Checks
     End Function
 
     Public Sub CloseProgram()
-        Globals.ProgramStartingUp = False
-        Main.Close()
+        If Globals.ProgramStartingUp Then Main.Dispose() Else Main.Close()
     End Sub
 End Module

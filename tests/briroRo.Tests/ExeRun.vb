@@ -1,31 +1,22 @@
 Imports System.Diagnostics
-Imports System.Xml.Linq
 
 ''' <summary>
 ''' Runs briroRo.exe as its own process, for what only a process shows: its command line and its
-''' end. Its settings are set in its user.config, which a first start without them creates.
+''' end.
 ''' </summary>
 Public NotInheritable Class ExeRun
     Implements IDisposable
 
-    Public ReadOnly Home As String = ProgramRun.NewHome()
-    Private Exe As Process
+    Public ReadOnly Home As String
+    Private ReadOnly Exe As Process
 
     Public Sub New(settings As Dictionary(Of String, String), ParamArray args As String())
-        ProgramRun.UseHome(Home)
-        Start()
-        Dim config As String = WaitForFile("user.config")
-        Exe.Kill()
-        Exe.WaitForExit()
-        Dim doc As XDocument = XDocument.Load(config)
-        For Each pair In settings
-            doc.Descendants("setting").First(Function(e) e.@name = pair.Key).Element("value").Value = pair.Value
-        Next
-        doc.Save(config)
-        Start(args)
+        Me.New(ProgramRun.NewHome(settings), args)
     End Sub
 
-    Private Sub Start(ParamArray args As String())
+    Public Sub New(home As String, ParamArray args As String())
+        Me.Home = home
+        ProgramRun.UseHome(home)
         Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ExeRun).Assembly.CodeBase).LocalPath)
         Exe = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "briroRo.exe") & """ " & String.Join(" ", args)) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})

@@ -3,7 +3,7 @@ Imports System.Threading
 ''' <summary>
 ''' Starts briroRo.exe as the program starts itself (its Main, My.Application, frmMain's default
 ''' instance), in an AppDomain of its own so that its module state and forms are fresh, with its
-''' settings set before it starts and its files kept in a folder of its own.
+''' settings and files kept in a folder of its own.
 ''' Checks run inside that AppDomain on the program's UI thread through Agent.
 ''' </summary>
 Public NotInheritable Class ProgramRun
@@ -14,27 +14,50 @@ Public NotInheritable Class ProgramRun
     Private ReadOnly Domain As AppDomain
     Private ReadOnly Agent As Agent
     Private ReadOnly Program As Thread
+    Private Shared SettingsFolder As String
 
-    Public Sub New(settings As Dictionary(Of String, String), Optional home As String = Nothing)
-        Me.Home = If(home, NewHome())
+    Private OwnsHome As Boolean
+
+    ''' <summary>A run in a new home, deleted at the end.</summary>
+    Public Sub New(settings As Dictionary(Of String, String))
+        Me.New(NewHome(settings))
+        OwnsHome = True
+    End Sub
+
+    Public Sub New(home As String)
+        Me.Home = home
         Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ProgramRun).Assembly.CodeBase).LocalPath)
-        UseHome(Me.Home)
-        Domain = AppDomain.CreateDomain("briroRo", Nothing, New AppDomainSetup With {.ApplicationBase = dir, .ConfigurationFile = Path.Combine(dir, "briroRo.exe.config")})
+        UseHome(home)
+        Domain = AppDomain.CreateDomain("briroRo.exe", Nothing, New AppDomainSetup With {.ApplicationBase = dir, .ConfigurationFile = Path.Combine(dir, "briroRo.exe.config")})
         Agent = CType(Domain.CreateInstanceAndUnwrap(GetType(Agent).Assembly.FullName, GetType(Agent).FullName), Agent)
-        Agent.Prepare(settings)
         Program = New Thread(Sub()
                                  Try
                                      Domain.ExecuteAssembly(Path.Combine(dir, "briroRo.exe"))
                                  Catch ex As AppDomainUnloadedException
                                  End Try
                              End Sub)
-        program.SetApartmentState(ApartmentState.STA)
-        program.IsBackground = True
-        program.Start()
+        Program.SetApartmentState(ApartmentState.STA)
+        Program.IsBackground = True
+        Program.Start()
     End Sub
 
-    Public Shared Function NewHome() As String
-        Return Path.Combine(Path.GetTempPath(), "briroRo-test-" & Guid.NewGuid().ToString("N"))
+    ''' <summary>
+    ''' A new home whose user.config holds these settings, where the program keeps it: in a folder
+    ''' that one bare start of the program shows.
+    ''' </summary>
+    Public Shared Function NewHome(settings As Dictionary(Of String, String)) As String
+        Dim home As String = Path.Combine(Path.GetTempPath(), "briroRo-test-" & Guid.NewGuid().ToString("N"))
+        If SettingsFolder Is Nothing Then
+            Using bare As New ExeRun(home)
+                SettingsFolder = Path.GetDirectoryName(bare.WaitForFile("user.config")).Substring(home.Length + 1)
+            End Using
+        End If
+        UseHome(home)
+        Directory.CreateDirectory(Path.Combine(home, SettingsFolder))
+        File.WriteAllText(Path.Combine(home, SettingsFolder, "user.config"), "<?xml version=""1.0"" encoding=""utf-8""?><configuration><configSections><sectionGroup name=""userSettings"" type=""System.Configuration.UserSettingsGroup, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089""><section name=""briroRo.My.MySettings"" type=""System.Configuration.ClientSettingsSection, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089"" requirePermission=""false"" /></sectionGroup></configSections><userSettings><briroRo.My.MySettings>" &
+            String.Concat(settings.Select(Function(pair) "<setting name=""" & pair.Key & """ serializeAs=""String""><value>" & Security.SecurityElement.Escape(pair.Value) & "</value></setting>")) &
+            "</briroRo.My.MySettings></userSettings></configuration>")
+        Return home
     End Function
 
     ''' <summary>Points the program's user folders (settings, debug file, Documents, Desktop) into home.</summary>
@@ -64,7 +87,9 @@ Public NotInheritable Class ProgramRun
     Public Sub WaitFor(name As String, Optional seconds As Integer = 60)
         Dim until As Date = Date.Now.AddSeconds(seconds)
         Do Until Agent.Call(name, {}) = "True"
-            If Date.Now > until Then Throw New TimeoutException("waited for " & name)
+            Agent.AnswerMessageBox()
+            If Date.Now > until Then Throw New TimeoutException("waited for " & name & "; message boxes: " & String.Join(" / ", Dialogs()) & "; debug file: " &
+                String.Join(vbLf, Directory.GetFiles(Home, "galteRelDEBUG.txt", SearchOption.AllDirectories).Select(Function(f) File.ReadAllText(f))))
             Thread.Sleep(200)
         Loop
     End Sub
@@ -82,7 +107,7 @@ Public NotInheritable Class ProgramRun
     Public Sub Dispose() Implements IDisposable.Dispose
         [Stop]()
         Try
-            Directory.Delete(Home, True)
+            If OwnsHome Then Directory.Delete(Home, True)
         Catch
         End Try
     End Sub
@@ -91,14 +116,6 @@ End Class
 ''' <summary>Lives in the program's AppDomain and runs checks on its UI thread.</summary>
 Public Class Agent
     Inherits MarshalByRefObject
-
-    ''' <summary>Gives the program's settings these values (each converted to its setting's type).</summary>
-    Public Sub Prepare(settings As Dictionary(Of String, String))
-        For Each pair In settings
-            Global.briroRo.My.Settings(pair.Key) = Convert.ChangeType(pair.Value, Global.briroRo.My.Settings.Properties(pair.Key).PropertyType)
-        Next
-        Global.briroRo.My.Settings.Save()
-    End Sub
 
     ''' <summary>The texts of the message boxes that the program showed, in order.</summary>
     Private ReadOnly Dialogs As New List(Of String)
@@ -128,13 +145,14 @@ Public Class Agent
         Return Convert.ToString(form.EndInvoke(pending))
     End Function
 
-    ''' <summary>Closes an open message box with the next answer, keeping its text.</summary>
-    Private Sub AnswerMessageBox()
-        Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+    ''' <summary>Closes an open modal window (a message box, a folder or value dialog) with the next answer; a message box's text is kept.</summary>
+    Public Sub AnswerMessageBox()
+        Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
         If box Is Nothing Then Return
         box.Invoke(Sub()
                        If box.IsDisposed OrElse box.DialogResult <> DialogResult.None Then Return
-                       Dialogs.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                       Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       Dialogs.Add(If(text Is Nothing, box.Name, CStr(text.GetValue(box))))
                        box.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
                    End Sub)
     End Sub
