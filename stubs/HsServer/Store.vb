@@ -50,8 +50,9 @@ Public Class Store
     Public CategoryNames As New SortedDictionary(Of String, String)
     Public CategoryRefs As New Dictionary(Of String, List(Of Integer))
     Public Events As New List(Of Events.EventData)
-    ''' <summary>Per devicechangeid, the refs changed since that id last asked.</summary>
-    Private ReadOnly ChangeQueues As New Dictionary(Of String, List(Of Integer))
+    ''' <summary>Every ref changed, in order, and per devicechangeid how much of it that id has been given.</summary>
+    Private ReadOnly ChangeLog As New List(Of Integer)
+    Private ReadOnly ChangesSeen As New Dictionary(Of String, Integer)
     Private FileTime As Date
 
     Public Sub New(path As String)
@@ -145,20 +146,18 @@ Public Class Store
     End Function
 
     Public Sub Changed(ref As Integer)
-        SyncLock ChangeQueues
-            For Each queue In ChangeQueues.Values
-                If Not queue.Contains(ref) Then queue.Add(ref)
-            Next
+        SyncLock ChangeLog
+            ChangeLog.Add(ref)
         End SyncLock
     End Sub
 
-    ''' <summary>The refs changed since this id last asked; a new id starts with none.</summary>
+    ''' <summary>The refs changed since this id last asked (since the server started, for a new id).</summary>
     Public Function TakeChanges(id As String) As List(Of Integer)
-        SyncLock ChangeQueues
-            Dim queue As List(Of Integer) = Nothing
-            If Not ChangeQueues.TryGetValue(id, queue) Then ChangeQueues(id) = New List(Of Integer)
-            ChangeQueues(id) = New List(Of Integer)
-            Return If(queue, New List(Of Integer))
+        SyncLock ChangeLog
+            Dim seen As Integer = 0
+            ChangesSeen.TryGetValue(id, seen)
+            ChangesSeen(id) = ChangeLog.Count
+            Return ChangeLog.Skip(seen).Distinct().ToList()
         End SyncLock
     End Function
 End Class

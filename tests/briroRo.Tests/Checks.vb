@@ -48,6 +48,20 @@ Public Module Checks
         Return String.Join("|", CType(Find(grid), DataGridView).Rows(index).Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.Value)))
     End Function
 
+    Public Function RowIs(grid As String, index As Integer, expected As String) As Boolean
+        Return Row(grid, index) = expected
+    End Function
+
+    ''' <summary>Selects the first item of a list box that starts with text.</summary>
+    Public Sub SelectListItem(list As String, text As String)
+        Dim box As ListBox = CType(Find(list), ListBox)
+        box.SelectedIndex = box.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ToString().StartsWith(text))
+    End Sub
+
+    Public Sub DoubleClick(name As String)
+        Raise(Find(name), "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+    End Sub
+
     ''' <summary>A list box's items joined by "|".</summary>
     Public Function Items(list As String) As String
         Return String.Join("|", CType(Find(list), ListBox).Items.Cast(Of Object))

@@ -84,9 +84,9 @@ Public NotInheritable Class ProgramRun
     End Function
 
     ''' <summary>Waits until Checks.name answers "True".</summary>
-    Public Sub WaitFor(name As String, Optional seconds As Integer = 60)
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Do Until Agent.Call(name, {}) = "True"
+    Public Sub WaitFor(name As String, ParamArray args As Object())
+        Dim until As Date = Date.Now.AddSeconds(60)
+        Do Until Agent.Call(name, args) = "True"
             Agent.AnswerMessageBox()
             If Date.Now > until Then Throw New TimeoutException("waited for " & name & "; message boxes: " & String.Join(" / ", Dialogs()) & "; debug file: " &
                 String.Join(vbLf, Directory.GetFiles(Home, "galteRelDEBUG.txt", SearchOption.AllDirectories).Select(Function(f) File.ReadAllText(f))))

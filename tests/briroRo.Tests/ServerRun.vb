@@ -35,6 +35,13 @@ Public NotInheritable Class ServerRun
         Loop
     End Function
 
+    ''' <summary>How many lines the server has printed that start with text.</summary>
+    Public Function Count(text As String) As Integer
+        SyncLock Output
+            Return Output.Where(Function(l) l.StartsWith(text)).Count()
+        End SyncLock
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Server.Kill()
         Server.WaitForExit()

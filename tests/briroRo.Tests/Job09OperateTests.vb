@@ -1,0 +1,19 @@
+Public Class Job09OperateTests
+    <Fact>
+    Public Sub CapiAndStatusControlsChangeTheServerAndTheDisplayFollows()
+        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+            run.WaitFor(NameOf(Checks.Started))
+            run.Call(NameOf(Checks.ClickDevice), 12)
+            run.Call(NameOf(Checks.ClickCell), "grdCapi", 0, 1)
+            server.WaitFor("CAPIControlHandler 12 0")
+            run.WaitFor(NameOf(Checks.RowIs), "grdDeviceFieldsHs4", 12, "|Value|0")
+            run.Call(NameOf(Checks.ClickCell), "grdCapi", 2, 1)
+            Assert.Equal({"frmSelectValue"}, run.Dialogs())
+            server.WaitFor("CAPIControlHandler 12 1")
+            run.WaitFor(NameOf(Checks.RowIs), "grdDeviceFieldsHs4", 12, "|Value|1")
+            run.Call(NameOf(Checks.ClickCell), "grdStatusControls", 1, 7)
+            server.WaitFor("SendControlForFeatureByValue 12 100")
+            run.WaitFor(NameOf(Checks.RowIs), "grdDeviceFieldsHs4", 12, "|Value|100")
+        End Using
+    End Sub
+End Class
