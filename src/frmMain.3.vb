@@ -122,6 +122,7 @@ Partial Public Class frmMain
                                            "User Note", "Voice Command", "User Access"}
         ' Rows follow the order of this array, so inserting a name shifts the index of every later
         ' row.
+        grdDeviceFieldsHs.Rows.Clear()
         For intRow = 0 To DeviceFieldList.Count - 1
             strField = DeviceFieldList(intRow)
             strRow = {Nothing, strField, ""}
@@ -145,6 +146,7 @@ Partial Public Class frmMain
                                            "TypeInfo.Type", "UserNote", "VoiceCommand",
                                            "UserAccess", "CanDim", "Version"}
         ' Each row is an empty first cell, the field name, and an empty value.
+        Me.grdDeviceFieldsHs4.Rows.Clear()
         For Each strField In DeviceFieldList
             strRow = {Nothing, strField, ""}
             Me.grdDeviceFieldsHs4.Rows.Add(strRow)

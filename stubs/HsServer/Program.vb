@@ -1,9 +1,10 @@
 ' The stand-in HomeSeer 4 server. A real server can't be had here, so this plain program answers
 ' what briroRo asks of one: the HS3 and HS4 objects on port 10400 through the stubs' HSCF transport,
 ' and HTTP on the web port that its gWebSvrPort setting names (/json requests, and files such as
-' status images from the html folder). Devices, features, events, categories and settings come
-' from the data file named on the command line (sample.xml is one); what the program changes
-' changes that store. Usage: mono HsServer.exe sample.xml [ip]   (ip defaults to 127.0.0.1)
+' status images from the html folder; no web port when the data file names none). Devices,
+' features, events, categories and settings come from the data file named on the command line
+' (sample.xml is one); what the program changes changes that store, and so does editing the data
+' file while the server runs. Usage: mono HsServer.exe sample.xml [ip]   (ip: 127.0.0.1 if none)
 Imports System.Net
 Imports System.Text
 Imports HSCF.Communication.ScsServices.Service
@@ -17,10 +18,14 @@ Module Program
         Dim hs4 As New Hs4Controller(Store)
         HscfServer.Publish(ip, 10400, New Dictionary(Of Type, MarshalByRefObject) From {
             {GetType(IHsController), hs4}, {GetType(HomeSeerAPI.IHSApplication), New Hs3Application(Store, hs4)}})
+        Dim port As String = Nothing
         Dim web As New HttpListener
-        web.Prefixes.Add("http://" & ip & ":" & Store.Settings("gWebSvrPort") & "/")
-        web.Start()
-        Console.WriteLine("HomeSeer stand-in ready: " & ip & ":10400, web port " & Store.Settings("gWebSvrPort"))
+        If Store.Settings.TryGetValue("gWebSvrPort", port) Then
+            web.Prefixes.Add("http://" & ip & ":" & port & "/")
+            web.Start()
+        End If
+        Console.WriteLine("HomeSeer stand-in ready: " & ip & ":10400, web port " & If(port, "none"))
+        If port Is Nothing Then Threading.Thread.Sleep(Threading.Timeout.Infinite)
         Do
             Dim context As HttpListenerContext = web.GetContext()
             Try
@@ -34,6 +39,7 @@ Module Program
     End Sub
 
     Private Sub Answer(context As HttpListenerContext)
+        Store.ReloadIfEdited()
         Dim request As HttpListenerRequest = context.Request
         Dim body As Byte()
         If request.Url.AbsolutePath.ToLowerInvariant() = "/json" Then

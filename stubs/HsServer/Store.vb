@@ -13,6 +13,8 @@ Public Class Record
     Public ExtraData As clsPlugExtraData
     ''' <summary>The data file's other attributes: DeviceString, Code, UserNote, VoiceCommand and the like.</summary>
     Public Attributes As New Dictionary(Of String, String)
+    ''' <summary>The record's entry in the data file (its features by ref), to see whether an edit touched it.</summary>
+    Public Source As String
 
     Public Function Text(name As String, Optional defaultText As String = "") As String
         Dim value As String = Nothing
@@ -45,15 +47,17 @@ End Class
 
 Public Class Store
     Public ReadOnly Path As String
-    Public Records As New SortedDictionary(Of Integer, Record)
-    Public Settings As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-    Public CategoryNames As New SortedDictionary(Of String, String)
-    Public CategoryRefs As New Dictionary(Of String, List(Of Integer))
-    Public Events As New List(Of Events.EventData)
+    Public Records As SortedDictionary(Of Integer, Record)
+    Public Settings As Dictionary(Of String, String)
+    Public CategoryNames As SortedDictionary(Of String, String)
+    Public CategoryRefs As Dictionary(Of String, List(Of Integer))
+    Public Events As List(Of Events.EventData)
     ''' <summary>Every ref changed, in order, and per devicechangeid how much of it that id has been given.</summary>
     Private ReadOnly ChangeLog As New List(Of Integer)
     Private ReadOnly ChangesSeen As New Dictionary(Of String, Integer)
     Private FileTime As Date
+    ''' <summary>While the file is read again, the records as they were.</summary>
+    Private Before As SortedDictionary(Of Integer, Record)
 
     Public Sub New(path As String)
         Me.Path = path
@@ -66,10 +70,23 @@ Public Class Store
         Return rec
     End Function
 
+    ''' <summary>
+    ''' Reads the data file again when it has been edited, as devices change, come or go on a real
+    ''' server: a device or feature whose entry in the file is new or edited is queued as changed;
+    ''' the others keep their state.
+    ''' </summary>
+    Public Sub ReloadIfEdited()
+        If IO.File.GetLastWriteTimeUtc(Path) = FileTime Then Return
+        Before = Records
+        Load()
+        Before = Nothing
+    End Sub
+
     Private Sub Load()
         FileTime = IO.File.GetLastWriteTimeUtc(Path)
         Dim root As XElement = XDocument.Load(Path).Root
-        Records.Clear() : Settings.Clear() : CategoryNames.Clear() : CategoryRefs.Clear() : Events.Clear()
+        Records = New SortedDictionary(Of Integer, Record) : Settings = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        CategoryNames = New SortedDictionary(Of String, String) : CategoryRefs = New Dictionary(Of String, List(Of Integer)) : Events = New List(Of Events.EventData)
         For Each a In root.Element("Settings").Attributes()
             Settings(a.Name.LocalName) = a.Value
         Next
@@ -90,7 +107,13 @@ Public Class Store
     End Sub
 
     Private Function Add(e As XElement, device As AbstractHsDevice, parentRef As Integer) As Record
-        Dim rec As New Record With {.Device = device, .ParentRef = parentRef}
+        Dim source As String = String.Concat(e.Attributes()) & String.Concat(e.Elements().Select(Function(x) If(x.Name = "Feature", x.@Ref, x.ToString())))
+        Dim old As Record = Nothing
+        If Before IsNot Nothing AndAlso Before.TryGetValue(CInt(e.@Ref), old) AndAlso old.Source = source Then
+            Records(old.Device.Ref) = old
+            Return old
+        End If
+        Dim rec As New Record With {.Device = device, .ParentRef = parentRef, .Source = source}
         For Each a In e.Attributes()
             rec.Attributes(a.Name.LocalName) = a.Value
         Next
@@ -121,6 +144,7 @@ Public Class Store
             Next
         End If
         Records(device.Ref) = rec
+        If Before IsNot Nothing Then Changed(device.Ref)
         Return rec
     End Function
 

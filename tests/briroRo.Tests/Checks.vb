@@ -12,7 +12,7 @@ Public Module Checks
 
     ''' <summary>A control of the main or the grid window, by name.</summary>
     Private Function Find(name As String) As Control
-        Return Main.Controls.Find(name, True).Concat(Globals.GridFormInstance.Controls.Find(name, True)).First()
+        Return New Form() {Main, Globals.GridFormInstance, Globals.DeviceChangesForm}.Where(Function(f) f IsNot Nothing).SelectMany(Function(f) f.Controls.Find(name, True)).First()
     End Function
 
     Private Sub Raise(target As Object, method As String, e As EventArgs)
@@ -30,6 +30,10 @@ Public Module Checks
     Public Function SelectedTab() As String
         Return Main.tabctrlDeviceInfo.SelectedTab.Name
     End Function
+
+    Public Sub ShowTab(name As String)
+        Main.tabctrlDeviceInfo.SelectedTab = CType(Find(name), TabPage)
+    End Sub
 
     Public Function Visible(name As String) As Boolean
         Return Find(name).Visible
@@ -49,7 +53,7 @@ Public Module Checks
     End Function
 
     Public Function RowIs(grid As String, index As Integer, expected As String) As Boolean
-        Return Row(grid, index) = expected
+        Return index < Rows(grid) AndAlso Row(grid, index) = expected
     End Function
 
     ''' <summary>Selects the first item of a list box that starts with text.</summary>
@@ -113,6 +117,26 @@ Public Module Checks
 
     Public Function CurrentDevRef() As Integer
         Return Globals.CurrentDevRef
+    End Function
+
+    ''' <summary>Clicks a context menu item of the grid or the main window.</summary>
+    Public Sub ClickMenu(name As String)
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+        Dim owner As Form = If(GetType(frmGrid).GetProperty(name, flags) IsNot Nothing, CType(Globals.GridFormInstance, Form), Main)
+        CType(owner.GetType().GetProperty(name, flags).GetValue(owner), ToolStripMenuItem).PerformClick()
+    End Sub
+
+    ''' <summary>The device change log: each row as ref:last value>new value, joined by " ".</summary>
+    Public Function Changes() As String
+        Return String.Join(" ", Main.grdDeviceChanges.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & ":" & Convert.ToString(r.Cells(3).Value) & ">" & r.Cells(4).Value))
+    End Function
+
+    Public Function ChangesAre(expected As String) As Boolean
+        Return Changes() = expected
+    End Function
+
+    Public Function SelectedAndBlockedRefs() As String
+        Return String.Join(",", Globals.SelectedRefs) & "/" & String.Join(",", Globals.BlockedRefs)
     End Function
 
     Public Sub Click(name As String)

@@ -8,9 +8,11 @@ Public NotInheritable Class ServerRun
     Private ReadOnly Server As Process
     Private ReadOnly Output As New List(Of String)
 
-    Public Sub New()
+    ''' <summary>Starts the server on the sample data, with text in it replaced by replacement.</summary>
+    Public Sub New(Optional text As String = "", Optional replacement As String = "")
         Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ServerRun).Assembly.CodeBase).LocalPath)
         File.Copy(Path.Combine(dir, "sample.xml"), DataFile)
+        Edit(text, replacement)
         Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "HsServer.exe") & """ """ & DataFile & """") With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         AddHandler Server.OutputDataReceived, Sub(s, e)
@@ -20,6 +22,11 @@ Public NotInheritable Class ServerRun
                                               End Sub
         Server.BeginOutputReadLine()
         WaitFor("HomeSeer stand-in ready")
+    End Sub
+
+    ''' <summary>Edits the data file, as a user does while the server runs.</summary>
+    Public Sub Edit(text As String, replacement As String)
+        If text <> "" Then File.WriteAllText(DataFile, File.ReadAllText(DataFile).Replace(text, replacement))
     End Sub
 
     ''' <summary>Waits until the server has printed a line that starts with text; that line.</summary>
