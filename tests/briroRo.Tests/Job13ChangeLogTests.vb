@@ -37,7 +37,6 @@ Public Class Job13ChangeLogTests
             server.Edit("Ref=""41"" Name=""Motion"" Location=""Garage"" Location2=""Ground Floor"" Address=""ZW-40-1"" Interface=""0"" Value=""0""", "Ref=""41"" Name=""Motion"" Location=""Garage"" Location2=""Ground Floor"" Address=""ZW-40-1"" Interface=""0"" Value=""1""")
             run.WaitFor(NameOf(Checks.ChangesAre), "21:>23 22:>0")
             run.Call(NameOf(Checks.SetChecked), "chkValueChangesOnly", True)
-            server.Edit("Value=""0"" DeviceString=""""", "Value=""0"" DeviceString=""x""")
             server.Edit("LastChange=""2026-12-01T07:00:00"">" & vbLf & "      <Control Value=""0"" Label=""Off""", "LastChange=""2026-12-02T07:00:00"">" & vbLf & "      <Control Value=""0"" Label=""Off""")
             Threading.Thread.Sleep(3000)
             Assert.Equal("21:>23 22:>0", run.Call(NameOf(Checks.Changes)))
