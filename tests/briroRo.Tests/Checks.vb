@@ -43,6 +43,10 @@ Public Module Checks
         Return Find(name).Text
     End Function
 
+    Public Function TextIs(name As String, expected As String) As Boolean
+        Return Find(name).Text = expected
+    End Function
+
     Public Function Rows(grid As String) As Integer
         Return CType(Find(grid), DataGridView).Rows.Count
     End Function
@@ -165,6 +169,28 @@ Public Module Checks
 
     Public Function Warnings() As String
         Return Globals.WarningMessage
+    End Function
+
+    Public Function LogItems() As String
+        Return String.Join("|", Main.lstLog.Items.Cast(Of Object))
+    End Function
+
+    Public Function TabOrder() As String
+        Return String.Join(",", Main.tabctrlDeviceInfo.TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
+    End Function
+
+    Public Function Bounds(form As String) As String
+        Dim window As Form = If(form = "grid", CType(Globals.GridFormInstance, Form), Main)
+        Return window.Bounds.ToString()
+    End Function
+
+    Public Sub SetBounds(form As String, left As Integer, top As Integer, width As Integer, height As Integer)
+        Dim window As Form = If(form = "grid", CType(Globals.GridFormInstance, Form), Main)
+        window.Bounds = New Rectangle(left, top, width, height)
+    End Sub
+
+    Public Function GridInTaskbar() As Boolean
+        Return Globals.GridFormInstance.ShowInTaskbar
     End Function
 
     Public Function JsonLogging() As Boolean
