@@ -35,6 +35,13 @@ Public Module Checks
         Main.tabctrlDeviceInfo.SelectedTab = CType(Find(name), TabPage)
     End Sub
 
+    ''' <summary>The screen point at the middle of a control, as "x y".</summary>
+    Public Function ScreenCenter(name As String) As String
+        Dim control As Control = Find(name)
+        Dim center As Point = control.PointToScreen(New Point(control.Width \ 2, control.Height \ 2))
+        Return center.X & " " & center.Y
+    End Function
+
     Public Function Visible(name As String) As Boolean
         Return Find(name).Visible
     End Function

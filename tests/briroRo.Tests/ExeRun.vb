@@ -24,6 +24,16 @@ Public NotInheritable Class ExeRun
         Exe.BeginErrorReadLine()
     End Sub
 
+    ''' <summary>Clicks the screen at "x y" and types text there, as a user does (xdotool).</summary>
+    Public Shared Sub ClickAndType(point As String, Optional text As String = "")
+        Process.Start("xdotool", "mousemove " & point & " click 1").WaitForExit()
+        If text <> "" Then Process.Start("xdotool", "type --delay 50 """ & text & """").WaitForExit()
+    End Sub
+
+    Public Function Ended(seconds As Integer) As Boolean
+        Return Exe.WaitForExit(seconds * 1000)
+    End Function
+
     ''' <summary>Waits for a file of that name to appear in the run's home; its path.</summary>
     Public Function WaitForFile(name As String, Optional seconds As Integer = 30) As String
         Dim until As Date = Date.Now.AddSeconds(seconds)
