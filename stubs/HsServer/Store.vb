@@ -124,6 +124,7 @@ Public Class Store
         device.Address = rec.Text("Address")
         device.Interface = rec.Text("Interface")
         device.Value = CDbl(rec.Text("Value", "0"))
+        device.IsValueInvalid = CBool(rec.Text("IsValueInvalid", "False"))
         device.Relationship = If(parentRef = 0, ERelationship.Device, ERelationship.Feature)
         If parentRef <> 0 Then device.AssociatedDevices.Add(parentRef)
         device.TypeInfo = New TypeInfo With {.ApiType = If(parentRef = 0, EApiType.Device, EApiType.Feature),
