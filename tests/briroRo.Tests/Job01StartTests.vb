@@ -19,6 +19,17 @@ Public Class Job01StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AnUnreachableServerShowsWhereTheDebugFileIsAndAnOlderOneIsRefused()
+        Using run As New ProgramRun(Connected())
+            Assert.StartsWith("Debug File Location: " & vbCrLf & vbCrLf, run.WaitForDialogs(1).Single())
+        End Using
+        Using server As New ServerRun("APIVersion=""4.0""", "APIVersion=""3.0"""), run As New ProgramRun(Connected())
+            Assert.StartsWith("Successfully connected to HS, but Version 3", run.WaitForDialogs(2).First())
+            Assert.Equal("True", run.Call(NameOf(Checks.Visible), "txtConnectError"))
+        End Using
+    End Sub
+
     Public Shared Function Connected() As Dictionary(Of String, String)
         Return New Dictionary(Of String, String) From {{"IpAddr", "127.0.0.1"}}
     End Function

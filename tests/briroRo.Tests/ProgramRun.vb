@@ -83,6 +83,18 @@ Public NotInheritable Class ProgramRun
         Return Agent.TakeDialogs()
     End Function
 
+    ''' <summary>Waits until the program has shown this many message boxes (answering them); their texts.</summary>
+    Public Function WaitForDialogs(count As Integer) As String()
+        Dim shown As New List(Of String)
+        Dim until As Date = Date.Now.AddSeconds(30)
+        Do While shown.Count < count AndAlso Date.Now < until
+            Agent.AnswerMessageBox()
+            shown.AddRange(Agent.TakeDialogs())
+            Thread.Sleep(200)
+        Loop
+        Return shown.ToArray()
+    End Function
+
     ''' <summary>Waits until Checks.name answers "True".</summary>
     Public Sub WaitFor(name As String, ParamArray args As Object())
         Dim until As Date = Date.Now.AddSeconds(60)
