@@ -55,6 +55,20 @@ Public NotInheritable Class ExeRun
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Presses Return (xdotool) over the middle of the 1600x1200 screen, where the program's dialogs
+    ''' open, until its debug file holds a line containing text.
+    ''' </summary>
+    Public Sub PressReturnUntilLog(text As String)
+        Dim until As Date = Date.Now.AddSeconds(60)
+        Dim debugFile As String = WaitForFile("galteRelDEBUG.txt")
+        Do Until ReadShared(debugFile).Contains(text)
+            If Date.Now > until Then Throw New TimeoutException("the debug file never said " & text)
+            Process.Start("xdotool", "mousemove 800 600 key Return").WaitForExit()
+            Threading.Thread.Sleep(1500)
+        Loop
+    End Sub
+
     Private Shared Function ReadShared(file As String) As String
         Using reader As New StreamReader(New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
             Return reader.ReadToEnd()

@@ -1,16 +1,11 @@
-Imports System.Diagnostics
-
 Public Class Job16FullDiagnosticsTests
     <Fact>
     Public Sub DiagOnTheCommandLineChecksEveryRefAndWritesTheCsvOnTheDesktop()
         Using server As New ServerRun("Ref=""21"" Name=""Temperature""", "Ref=""21"" IsValueInvalid=""True"" Name=""Temperature"""),
               exe As New ExeRun(Job01StartTests.Connected(), "DIAG")
             exe.WaitForLog("Diagnostic Mode selected from command line")
-            Threading.Thread.Sleep(2000)
-            Process.Start("xdotool", "key Return").WaitForExit()
-            exe.WaitForLog("DIAG Device Diagnostics Program Started")
-            Threading.Thread.Sleep(2000)
-            Process.Start("xdotool", "key Return").WaitForExit()
+            exe.PressReturnUntilLog("DIAG Device Diagnostics Program Started")
+            exe.PressReturnUntilLog("DIAG Starting ...")
             exe.WaitForLog("DIAG Device Diagnostics Complete.")
             exe.WaitForLog("DIAG Number of HS3 Refs Found: 10. All Good.")
             Assert.Equal({"Dev Ref,Name,HS3 Relationship,HS4 Relationship,HS4 IsRefDev,Child Ref,Comments",

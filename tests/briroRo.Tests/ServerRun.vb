@@ -21,7 +21,12 @@ Public NotInheritable Class ServerRun
                                                   End SyncLock
                                               End Sub
         Server.BeginOutputReadLine()
-        WaitFor("HomeSeer stand-in ready")
+        Try
+            WaitFor("HomeSeer stand-in ready")
+        Catch
+            Dispose()
+            Throw
+        End Try
     End Sub
 
     ''' <summary>Edits the data file, as a user does while the server runs.</summary>
