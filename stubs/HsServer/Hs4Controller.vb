@@ -57,7 +57,7 @@ Public Class Hs4Controller
         Dim answer As New HsDevice With {.Ref = d.Ref, .Name = d.Name, .Location = d.Location, .Location2 = d.Location2,
             .Address = d.Address, .Interface = d.Interface, .Relationship = d.Relationship, .AssociatedDevices = d.AssociatedDevices,
             .TypeInfo = d.TypeInfo, .Value = d.Value, .IsValueInvalid = d.IsValueInvalid}
-        If withFeatures Then answer.Features = d.AssociatedDevices.Where(Function(f) rec.ParentRef = 0).Select(Function(f) GetFeatureByRef(f)).ToList()
+        If withFeatures Then answer.Features = d.AssociatedDevices.Select(Function(f) GetFeatureByRef(f)).ToList()
         Return answer
     End Function
 

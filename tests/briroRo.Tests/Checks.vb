@@ -126,10 +126,6 @@ Public Module Checks
             Where(Function(r) r.Cells(column).Style.ForeColor = Color.Red).Select(Function(r) Convert.ToString(r.Cells(column).Value)))
     End Function
 
-    Public Function CurrentDevRef() As Integer
-        Return Globals.CurrentDevRef
-    End Function
-
     ''' <summary>Clicks a context menu item of the grid or the main window.</summary>
     Public Sub ClickMenu(name As String)
         Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance

@@ -45,27 +45,17 @@ Public NotInheritable Class ExeRun
         Loop
     End Function
 
-    ''' <summary>Waits until the program's debug file holds a line containing text.</summary>
-    Public Sub WaitForLog(text As String, Optional seconds As Integer = 60)
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Dim debugFile As String = WaitForFile("galteRelDEBUG.txt")
-        Do Until ReadShared(debugFile).Contains(text)
-            If Date.Now > until Then Throw New TimeoutException("the debug file never said " & text)
-            Threading.Thread.Sleep(200)
-        Loop
-    End Sub
-
     ''' <summary>
-    ''' Presses Return (xdotool) over the middle of the 1600x1200 screen, where the program's dialogs
-    ''' open, until its debug file holds a line containing text.
+    ''' Waits until the program's debug file holds a line containing text; with pressReturn, pressing
+    ''' Return (xdotool) meanwhile over the middle of the 1600x1200 screen, where its dialogs open.
     ''' </summary>
-    Public Sub PressReturnUntilLog(text As String)
+    Public Sub WaitForLog(text As String, Optional pressReturn As Boolean = False)
         Dim until As Date = Date.Now.AddSeconds(60)
         Dim debugFile As String = WaitForFile("galteRelDEBUG.txt")
         Do Until ReadShared(debugFile).Contains(text)
             If Date.Now > until Then Throw New TimeoutException("the debug file never said " & text)
-            Process.Start("xdotool", "mousemove 800 600 key Return").WaitForExit()
-            Threading.Thread.Sleep(1500)
+            If pressReturn Then Process.Start("xdotool", "mousemove 800 600 key Return").WaitForExit()
+            Threading.Thread.Sleep(If(pressReturn, 1500, 200))
         Loop
     End Sub
 
