@@ -140,16 +140,16 @@ Partial Public Class frmMain
             grdDeviceFieldsHs4.Rows(7).Cells(2).Value = ControllerV4.GetFirstLocationName
             grdDeviceFieldsHs4.Rows(8).Cells(2).Value = ControllerV4.GetSecondLocationName
             grdDeviceFieldsHs4.Rows(9).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.Address)
-            grdDeviceFieldsHs4.Rows(10).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.Code)
-            Dim srWork As String = ControllerV4.GetPropertyByRef(DevRef, EProperty.Interface).ToString
+            grdDeviceFieldsHs4.Rows(10).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.Interface)
+            Dim srWork As String = ControllerV4.GetPropertyByRef(DevRef, EProperty.Relationship).ToString
             ' Shows the value as text followed by its integer form in parentheses, as "<text>
             ' (<integer>)". CInt must accept the value, or the outer Catch is reached.
-            srWork = srWork & " (" & CInt(ControllerV4.GetPropertyByRef(DevRef, EProperty.Interface)).ToString & ")"
+            srWork = srWork & " (" & CInt(ControllerV4.GetPropertyByRef(DevRef, EProperty.Relationship)).ToString & ")"
             grdDeviceFieldsHs4.Rows(11).Cells(2).Value = srWork
             grdDeviceFieldsHs4.Rows(12).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.Value)
             grdDeviceFieldsHs4.Rows(13).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.DisplayedStatus)
-            grdDeviceFieldsHs4.Rows(14).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.DeviceString)
-            grdDeviceFieldsHs4.Rows(15).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.Status)
+            grdDeviceFieldsHs4.Rows(14).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.Image)
+            grdDeviceFieldsHs4.Rows(15).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.LastChange)
 
 
             Dim devtypeInfo As HomeSeer.PluginSdk.Devices.Identification.TypeInfo
@@ -166,8 +166,8 @@ Partial Public Class frmMain
             grdDeviceFieldsHs4.Rows(23).Cells(2).Value = ControllerV4.GetPropertyByRef(DevRef, EProperty.UserAccess)
 
             ' CBool and CDbl throw on values they cannot convert, and that ends the display.
-            grdDeviceFieldsHs4.Rows(24).Cells(2).Value = CBool(ControllerV4.GetPropertyByRef(DevRef, EProperty.ModificationNotification))
-            grdDeviceFieldsHs4.Rows(25).Cells(2).Value = CDbl(ControllerV4.GetPropertyByRef(DevRef, EProperty.NextScheduledNotice))
+            grdDeviceFieldsHs4.Rows(24).Cells(2).Value = CBool(ControllerV4.GetPropertyByRef(DevRef, EProperty.CanDim))
+            grdDeviceFieldsHs4.Rows(25).Cells(2).Value = CDbl(ControllerV4.GetPropertyByRef(DevRef, EProperty.Version))
 
             srWork = LegacyApplication.DeviceVGP_GetGraphic(DevRef, LegacyApplication.DeviceValueEx(DevRef))
             ' Paths of two characters or fewer are treated as no graphic, and no download is

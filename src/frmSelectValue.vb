@@ -18,7 +18,7 @@ Public Class frmSelectValue
     ''' This hides rather than closes, so the form and its list stay available for reuse.
     ''' </summary>
     Private Sub btnOkay_Click(sender As Object, e As System.EventArgs) Handles btnOkay.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 

@@ -38,21 +38,20 @@ Namespace HomeSeer.PluginSdk.Devices
         Address
         AdditionalStatusData
         AssociatedDevices
-        Code
-        DeviceString
+        CanDim
         DeviceType
         DisplayedStatus
+        Image
         [Interface]
         LastChange
         Location
         Location2
-        ModificationNotification
         Name
-        NextScheduledNotice
-        Status
+        Relationship
         UserAccess
         UserNote
         Value
+        Version
         VoiceCommand
     End Enum
 

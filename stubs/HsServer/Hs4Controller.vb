@@ -91,11 +91,13 @@ Public Class Hs4Controller
             Case EProperty.Value : Return d.Value
             Case EProperty.AssociatedDevices : Return d.AssociatedDevices
             Case EProperty.DeviceType : Return d.TypeInfo
+            Case EProperty.Relationship : Return d.Relationship
             Case EProperty.LastChange : Return rec.LastChange
-            Case EProperty.DisplayedStatus, EProperty.Status : Return rec.StatusText
+            Case EProperty.DisplayedStatus : Return rec.StatusText
+            Case EProperty.Image : Return If(rec.GraphicFor(d.Value)?.Graphic, "")
+            Case EProperty.CanDim : Return rec.Controls.Any(Function(c) c.ControlUse = EControlUse.Dim)
+            Case EProperty.Version : Return CDbl(rec.Text(prop.ToString(), "0"))
             Case EProperty.AdditionalStatusData : Return Nothing
-            Case EProperty.ModificationNotification : Return CBool(rec.Text(prop.ToString(), "False"))
-            Case EProperty.NextScheduledNotice : Return CDbl(rec.Text(prop.ToString(), "0"))
             Case Else : Return rec.Text(prop.ToString())
         End Select
     End Function

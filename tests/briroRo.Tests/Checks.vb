@@ -91,6 +91,20 @@ Public Module Checks
         Raise(view, "OnCellContentClick", New DataGridViewCellEventArgs(column, rowIndex))
     End Sub
 
+    ''' <summary>Clicks a grid cell that opens the value dialog, then picks a value there and presses its OK button.</summary>
+    Public Sub ClickCellAndChooseValue(grid As String, rowIndex As Integer, column As Integer, valueIndex As Integer)
+        Main.BeginInvoke(Sub() ClickCell(grid, rowIndex, column))
+        Main.BeginInvoke(Sub()
+                             Dim dialog As frmSelectValue = Application.OpenForms.OfType(Of frmSelectValue)().Single()
+                             dialog.cboValues.SelectedIndex = valueIndex
+                             Raise(dialog.btnOkay, "OnClick", EventArgs.Empty)
+                         End Sub)
+    End Sub
+
+    Public Function MainEnabled() As Boolean
+        Return Main.Enabled
+    End Function
+
     ''' <summary>Clicks the device grid's row of a ref.</summary>
     Public Sub ClickDevice(ref As Integer)
         Dim view As DataGridView = Globals.GridFormInstance.grdDevices
