@@ -115,8 +115,7 @@ Public Class Hs3Application
     End Function
 
     Public Function DeviceVGP_GetGraphic(ref As Integer, value As Double) As String Implements IHSApplication.DeviceVGP_GetGraphic
-        Dim graphic As StatusGraphic = Store.Find(ref).GraphicFor(value)
-        Return If(graphic Is Nothing, "", graphic.Graphic)
+        Return Store.Find(ref).ImageFor(value)
     End Function
 
     Public Function CAPIGetStatus(ref As Integer) As CAPIStatus Implements IHSApplication.CAPIGetStatus

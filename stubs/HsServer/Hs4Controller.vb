@@ -94,7 +94,7 @@ Public Class Hs4Controller
             Case EProperty.Relationship : Return d.Relationship
             Case EProperty.LastChange : Return rec.LastChange
             Case EProperty.DisplayedStatus : Return rec.StatusText
-            Case EProperty.Image : Return If(rec.GraphicFor(d.Value)?.Graphic, "")
+            Case EProperty.Image : Return rec.ImageFor(d.Value)
             Case EProperty.CanDim : Return rec.Controls.Any(Function(c) c.ControlUse = EControlUse.Dim)
             Case EProperty.Version : Return CDbl(rec.Text(prop.ToString(), "0"))
             Case EProperty.AdditionalStatusData : Return Nothing

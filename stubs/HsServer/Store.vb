@@ -31,6 +31,11 @@ Public Class Record
         Return Graphics.FirstOrDefault(Function(g) g.IsValueInRange(value))
     End Function
 
+    ''' <summary>The image of the status graphic for the value; empty when there is none.</summary>
+    Public Function ImageFor(value As Double) As String
+        Return If(GraphicFor(value)?.Graphic, "")
+    End Function
+
     Public Function ControlFor(value As Double) As StatusControl
         Return Controls.FirstOrDefault(Function(c) c.IsValueInRange(value))
     End Function
