@@ -135,22 +135,18 @@ Public Class frmDiagnostics
                             RelationshipCheck(6) += "hs4.GetDeviceByRef WAS successfull for ref " & FeatRefIDX.ToString & ", and HS4 Relationship=" & Hs4FeatGetDevResult.Relationship.ToString & ". "
                             If Hs4FeatGetDevResult.Relationship = HomeSeer.PluginSdk.Devices.Identification.ERelationship.Feature Then
                                 If Hs4FeatGetDevResult.AssociatedDevices.Count <> 1 Then
-                                    ReDim RelationshipCheck(6)
                                     RelationshipCheck(0) = DevRefIDX.ToString
                                     RelationshipCheck(3) = Hs4FeatGetDevResult.Relationship.ToString
                                     RelationshipCheck(5) = FeatRefIDX.ToString
                                     RelationshipCheck(6) += "Child should have exactly ONE AssociatedDevice, but it has: " & Hs4FeatGetDevResult.AssociatedDevices.Count.ToString & ". "
-                                    InsertLine(RelationshipCheck)
                                 Else
                                     ' With exactly one associated device, that device must be the
                                     ' parent currently being processed.
                                     If Hs4FeatGetDevResult.AssociatedDevices.ElementAtOrDefault(0) <> DevRefIDX Then
-                                        ReDim RelationshipCheck(6)
                                         RelationshipCheck(0) = DevRefIDX.ToString
                                         RelationshipCheck(3) = Hs4FeatGetDevResult.Relationship.ToString
                                         RelationshipCheck(5) = FeatRefIDX.ToString
                                         RelationshipCheck(6) += "Child points to wrong Device as Parent. Points to " & Hs4FeatGetDevResult.AssociatedDevices.ElementAtOrDefault(0) & ". "
-                                        InsertLine(RelationshipCheck)
                                     End If
                                 End If
                             End If
@@ -182,6 +178,7 @@ Public Class frmDiagnostics
                             End If
 
                         Else
+                            ReDim RelationshipCheck(6)
                             RelationshipCheck(0) = DevRefIDX.ToString
                             RelationshipCheck(3) = hs4Feat.Relationship.ToString
                             RelationshipCheck(5) = FeatRefIDX.ToString
@@ -207,9 +204,14 @@ Public Class frmDiagnostics
             lblCurrentDevRef.Refresh()
             ReDim RelationshipCheck(6)
             RelationshipCheck(5) = FeatID.ToString
-            ' Unlike the first pass, this call is not wrapped in Try. An exception here ends the
-            ' whole run.
-            hs4Feat = Globals.ControllerV4.GetFeatureByRef(FeatID)
+            ' As in the first pass, a thrown exception is treated the same as a Nothing result.
+            Try
+                hs4Feat = Globals.ControllerV4.GetFeatureByRef(FeatID)
+            Catch ex As Exception
+                DiagLog("        Exception occurred while GetFeatureByRef for ref " & FeatID.ToString)
+                DiagLog("            Ex=" & ex.Message)
+                hs4Feat = Nothing
+            End Try
             If hs4Feat Is Nothing Then
                 RelationshipCheck(6) += "hs4.GetFeatureByRef failed for Ref " & FeatID.ToString & ", check HS4 log. "
                 InsertLine(RelationshipCheck)
@@ -269,7 +271,8 @@ Public Class frmDiagnostics
     End Sub
     ''' <summary>
     ''' Writes one row to the grid and one line to the CSV file. Each value is wrapped in double
-    ''' quotes and the values are separated by commas. A Nothing slot becomes an empty quoted field.
+    ''' quotes, a quote inside a value is doubled, and the values are separated by commas. A Nothing
+    ''' slot becomes an empty quoted field.
     ''' </summary>
     Friend Sub InsertLine(aRow() As String)
         Dim sQ = ControlChars.Quote
@@ -279,7 +282,7 @@ Public Class frmDiagnostics
         Dim s As String = ""
         For Each val As String In aRow
             If s.Length > 0 Then s = s & ","
-            s = s & sQ & val & sQ
+            s = s & sQ & Replace(val, sQ, sQ & sQ) & sQ
         Next
         GridWriter.WriteLine(s)
         ' Flushing after every row keeps the CSV complete up to the last problem, even if the run

@@ -43,12 +43,13 @@ Public Class frmGrid
         MainFormInstance.PopulateFeaturesGrid(CurrentDevRef)
     End Sub
     Private Sub btnSaveDevices_Click(sender As Object, e As EventArgs) Handles btnSaveDevices.Click
+        Dim objWriter As IO.StreamWriter = Nothing
         Try
             If MainFormInstance.dlgCsvFolder.ShowDialog() <> DialogResult.OK Then Exit Sub
             Dim FilePath As String = MainFormInstance.dlgCsvFolder.SelectedPath
             ' The file is always named HSdevices.csv in the chosen folder, and False overwrites
             ' any existing file of that name.
-            Dim objWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(FilePath & "\HSdevices.csv", False)
+            objWriter = My.Computer.FileSystem.OpenTextFileWriter(FilePath & "\HSdevices.csv", False)
             Dim line As String = ""
             ' Each header is wrapped in quotes. An Address column is added after the grid columns
             ' because the address is looked up per row from the controller. For example, headers
@@ -75,6 +76,7 @@ Public Class frmGrid
             Next
             objWriter.Close()
         Catch ex As Exception
+            objWriter?.Close()
             MsgBox("Exception writing CSV file." & vbCrLf & vbCrLf & ex.Message, , "briroRo")
         End Try
     End Sub
@@ -477,36 +479,44 @@ Public Class frmGrid
         Dim valuenow As Double
         ' The value checks fetch the ref again through the device or the feature call, depending
         ' on its kind, since hsd or hsf may have been overwritten by child lookups above.
-        If ControllerV4.IsRefDevice(DevRef) Then
-            hsd = ControllerV4.GetDeviceByRef(DevRef)
-            hascontrol = ControlExists(DevRef, hsd.Value)
-            valuenow = hsd.Value
-        Else
-            hsf = ControllerV4.GetFeatureByRef(DevRef)
-            hascontrol = ControlExists(DevRef, hsf.Value)
-            valuenow = hsf.Value
-        End If
-        If hascontrol Then
-            diagmsg &= vbCrLf & "OK    " & DevRef.ToString & " has a valid Control for its current Value of " & valuenow.ToString
-        Else
-            diagmsg &= vbCrLf & "WARN  " & DevRef.ToString & " does NOT have a valid Control for its current Value of " & valuenow.ToString
-        End If
+        Try
+            If ControllerV4.IsRefDevice(DevRef) Then
+                hsd = ControllerV4.GetDeviceByRef(DevRef)
+                hascontrol = ControlExists(DevRef, hsd.Value)
+                valuenow = hsd.Value
+            Else
+                hsf = ControllerV4.GetFeatureByRef(DevRef)
+                hascontrol = ControlExists(DevRef, hsf.Value)
+                valuenow = hsf.Value
+            End If
+            If hascontrol Then
+                diagmsg &= vbCrLf & "OK    " & DevRef.ToString & " has a valid Control for its current Value of " & valuenow.ToString
+            Else
+                diagmsg &= vbCrLf & "WARN  " & DevRef.ToString & " does NOT have a valid Control for its current Value of " & valuenow.ToString
+            End If
+        Catch ex As Exception
+            diagmsg &= vbCrLf & "FAIL  Control check for the current Value exception: " & ex.Message
+        End Try
 
         Dim hasstatus As Boolean       ' Determine if a Status Graphic exists for the Value
-        If ControllerV4.IsRefDevice(DevRef) Then
-            hsd = ControllerV4.GetDeviceByRef(DevRef)
-            hasstatus = StatusExists(DevRef, hsd.Value)
-            valuenow = hsd.Value
-        Else
-            hsf = ControllerV4.GetFeatureByRef(DevRef)
-            hasstatus = StatusExists(DevRef, hsf.Value)
-            valuenow = hsf.Value
-        End If
-        If hasstatus Then
-            diagmsg &= vbCrLf & "OK    " & DevRef.ToString & " has a valid Status/Graphic for its current Value of " & valuenow.ToString
-        Else
-            diagmsg &= vbCrLf & "WARN   " & DevRef.ToString & " does NOT have a valid Status/Graphic for its current Value of " & valuenow.ToString
-        End If
+        Try
+            If ControllerV4.IsRefDevice(DevRef) Then
+                hsd = ControllerV4.GetDeviceByRef(DevRef)
+                hasstatus = StatusExists(DevRef, hsd.Value)
+                valuenow = hsd.Value
+            Else
+                hsf = ControllerV4.GetFeatureByRef(DevRef)
+                hasstatus = StatusExists(DevRef, hsf.Value)
+                valuenow = hsf.Value
+            End If
+            If hasstatus Then
+                diagmsg &= vbCrLf & "OK    " & DevRef.ToString & " has a valid Status/Graphic for its current Value of " & valuenow.ToString
+            Else
+                diagmsg &= vbCrLf & "WARN   " & DevRef.ToString & " does NOT have a valid Status/Graphic for its current Value of " & valuenow.ToString
+            End If
+        Catch ex As Exception
+            diagmsg &= vbCrLf & "FAIL  Status/Graphic check for the current Value exception: " & ex.Message
+        End Try
         MsgBox(diagmsg, , "galteRel Device Diagnostics")
     End Sub
     ''' <summary>

@@ -66,11 +66,13 @@ Partial Public Class frmMain
             Log($"RC from HS JSON request: {CInt(resp.StatusCode)}  {resp.StatusDescription}", False, ELogType.Info)
             Log("Response from  JSON Call is not OK", False, ELogType.Error)
             Log($"Json call: {Request}", False, ELogType.Error)
+            resp.Close()
             Return ""
         End If
 
         sr = New IO.StreamReader(resp.GetResponseStream)
         sResponse = sr.ReadToEnd
+        sr.Close()
         sReturn = ExtractFromJson(sResponse)
         ' Callers receive an empty string, not Nothing, on every failure path.
         Return sReturn
@@ -102,6 +104,7 @@ Partial Public Class frmMain
         If msgresult = MsgBoxResult.Yes Then
             dxf.ShowDialog()
         End If
+        dxf.Dispose()
     End Sub
 
 #End Region

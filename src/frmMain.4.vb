@@ -26,8 +26,8 @@ Partial Public Class frmMain
         Dim recDev As Scheduler.Classes.DeviceClass
         Dim DevRef As Integer
         Dim rowArray(3) As String
-        ' One WebClient serves every image fetch in this call. DownloadData is synchronous, so the
-        ' form waits on each graphic.
+        ' One WebClient serves every image fetch in this call, and is disposed when it ends.
+        ' DownloadData is synchronous, so the form waits on each graphic.
         Dim picClient As System.Net.WebClient = New WebClient
         ' A shared 1x1 placeholder goes in image cells and picGraphic wherever no graphic is
         ' shown.
@@ -377,6 +377,7 @@ Partial Public Class frmMain
                                 imgSource = Image.FromStream(New MemoryStream(picClient.DownloadData(strURL)))
                                 ' Scaled to 25x25 to fit the 25-pixel row height set at 310.
                                 imgDisplay = New Bitmap(imgSource, New Size(25, 25))
+                                imgSource.Dispose()
                                 grdStatusGraphics.Rows(grdStatusGraphics.Rows.Count - 1).Cells(5).Value = imgDisplay
 
                             Catch ex As Exception
@@ -432,15 +433,21 @@ Partial Public Class frmMain
                 strURL = BaseUrl & "/" & srImageName
                 strURL = strURL.Replace("\", "/")
 
-                ' This download has no inner Try, unlike the ones at 158 and 324. A failed fetch
-                ' or decode goes to the outer Catch, and the Summary, relationship, Misc, Extra
-                ' Data and Cats tabs are then not refreshed.
-                imgSource = Image.FromStream(New MemoryStream(picClient.DownloadData(strURL)))
+                ' As with the downloads at 158 and 324, a failed fetch or decode only blanks the
+                ' picture, and the rest of the display goes on.
+                Try
+                    imgSource = Image.FromStream(New MemoryStream(picClient.DownloadData(strURL)))
 
-                ' Scaled to 50x50 for the dashboard picture.
-                imgDisplay = New Bitmap(imgSource, New Size(50, 50))
+                    ' Scaled to 50x50 for the dashboard picture.
+                    imgDisplay = New Bitmap(imgSource, New Size(50, 50))
+                    imgSource.Dispose()
 
-                picGraphic.Image = imgDisplay
+                    picGraphic.Image = imgDisplay
+                Catch ex As Exception
+                    Log("Exception trying to get Device Image for DevRef " & DevRef.ToString & "  at:" & strURL, False, ELogType.Error)
+                    Log("  EX:" & ex.Message, False, ELogType.Error)
+                    picGraphic.Image = bmpBlank
+                End Try
             Else
                 lblLabel.Text = "?"
                 picGraphic.Image = bmpBlank
@@ -761,6 +768,7 @@ Partial Public Class frmMain
                                     rowArray(1) = iKid.ToString
                                     rowArray(2) = "Error"
                                     rowArray(3) = "Error"
+                                    grdRelationships.Rows.Add(rowArray)
                                     Log("Could not get the child node device for this device, displaying errors", False, ELogType.Warning)
                                     Log("     Associated Device DevRef= " & iKid.ToString, False, ELogType.Warning)
                                 End If
@@ -1012,6 +1020,8 @@ Partial Public Class frmMain
             Log("Ex: " & ex.Message, False, ELogType.Error)
             MsgBox("Exception Displaying Information for DevRef " & DevRef.ToString & vbNewLine & vbNewLine & "Ex: " & ex.Message & vbNewLine & vbNewLine & "Please send debug output to welsalin (location of debug file shown in HS log)", MsgBoxStyle.OkOnly, "briroRo")
 
+        Finally
+            picClient.Dispose()
         End Try
 
 

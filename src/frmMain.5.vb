@@ -273,6 +273,8 @@ Partial Public Class frmMain
         Dim RowIndex As Integer
 
 
+        ' Header clicks have row index -1.
+        If e.RowIndex < 0 Then Exit Sub
         ColIndex = e.ColumnIndex
         RowIndex = e.RowIndex
         Cd = CurrentDevRef
@@ -435,8 +437,9 @@ Partial Public Class frmMain
     Private Sub grdRelationships_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles grdRelationships.CellContentClick
 
 
-        If e.ColumnIndex = 3 Then
-            ' Column 3 is the link column; column 1 holds the related ref.
+        If e.ColumnIndex = 3 And e.RowIndex >= 0 Then
+            ' Column 3 is the link column; column 1 holds the related ref. Header clicks have row
+            ' index -1.
             CurrentDevRef = CInt(Me.grdRelationships.Rows(e.RowIndex).Cells(1).Value)
             DisplayDeviceInfo()
             ScrollToCurrentDevice()

@@ -358,7 +358,7 @@ Partial Public Class frmMain
 
     End Function
 
-    Private Sub lstCatAllCats_Click(sender As Object, e As EventArgs) Handles lstCatAllCats.Click
+    Private Sub lstCatAllCats_Click(sender As Object, e As EventArgs) Handles lstCatAllCats.Click, lstCatAllCats.SelectedIndexChanged
 
         PopulateDevicesInCategory()
 
@@ -384,8 +384,8 @@ Partial Public Class frmMain
                     ' removed from the category.
                     s = Format(ID, "0000") & " is defined in this category, but does not exist!"
                 Else
-                    ' The line starts with the ref padded to four digits, and the double-click and
-                    ' remove handlers read it back from there.
+                    ' The line starts with the ref padded to four digits, then a space, and the
+                    ' double-click and remove handlers read it back from there.
                     s = Format(dev.Ref(LegacyApplication), "0000") & " " & dev.Location2(LegacyApplication) & " " & dev.Location(LegacyApplication) & " " & dev.Name(LegacyApplication)
                 End If
                 lstCatDevicesInCategory.Items.Add(s)
@@ -435,7 +435,7 @@ Partial Public Class frmMain
         End If
 
         ' This relies on lstCatDevicesInCategory showing the selected category's members, which
-        ' PopulateDevicesInCategory fills on each click.
+        ' PopulateDevicesInCategory fills on each click or change of selection.
         If lstCatDevicesInCategory.Items.Count > 0 Then
             MsgBox("Selected Category has Devices assigned to it, you cannot Delete it", , "briroRo")
             Exit Sub
@@ -488,10 +488,10 @@ Partial Public Class frmMain
         If ii < 0 Then Exit Sub
 
         Dim rr As String = lstCatDevicesInCategory.Items(ii).ToString
-        ' Parses the four-digit ref prefix written by PopulateDevicesInCategory. If that Format
-        ' changes, this parse and the one in btnCatRemoveDeviceFromCategory_Click must change with
-        ' it.
-        Dim xx As String = rr.Substring(0, 4)
+        ' Parses the ref prefix (at least four digits, up to the first space) written by
+        ' PopulateDevicesInCategory. If that Format changes, this parse and the one in
+        ' btnCatRemoveDeviceFromCategory_Click must change with it.
+        Dim xx As String = rr.Substring(0, rr.IndexOf(" "))
         ii = CInt(xx)
         CurrentDevRef = ii
         ScrollToCurrentDevice()
@@ -508,7 +508,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         Dim rr As String = lstCatDevicesInCategory.Items(ii).ToString
-        Dim xx As String = rr.Substring(0, 4)
+        Dim xx As String = rr.Substring(0, rr.IndexOf(" "))
 
         ii = CInt(xx)
 

@@ -191,6 +191,8 @@ Partial Public Class frmMain
         Dim StatusControl As StatusControl
         Dim ControlSent As Boolean
 
+        ' Header clicks have row index -1.
+        If e.RowIndex < 0 Then Exit Sub
         col = e.ColumnIndex
         row = e.RowIndex
         CurrentDevRef = Globals.CurrentDevRef
@@ -303,7 +305,8 @@ Partial Public Class frmMain
         row = e.RowIndex
         col = e.ColumnIndex
 
-        If col = 0 Then
+        ' Header clicks have row index -1.
+        If col = 0 And row >= 0 Then
             ' Column 3 holds the snippet name, and values of 2 characters or fewer mean the row
             ' has no snippet.
             If grdSummary.Rows(row).Cells(3).Value.ToString.Length > 2 Then
@@ -383,15 +386,15 @@ Partial Public Class frmMain
                 End If
 
             ' The current state is read from the controller rather than the checkbox, and the cell
-            ' is then set to the opposite state.
+            ' is then set to the opposite state when the controller accepts the change.
             Case 4
                 IsEnabled = ControllerV4.EventEnabled(EventRefInt)
                 If IsEnabled Then
                     ok = ControllerV4.DisableEventByRef(EventRefInt)
-                    grdEvents.Rows(e.RowIndex).Cells(4).Value = False
+                    grdEvents.Rows(e.RowIndex).Cells(4).Value = Not ok
                 Else
                     ok = ControllerV4.EnableEventByRef(EventRefInt)
-                    grdEvents.Rows(e.RowIndex).Cells(4).Value = True
+                    grdEvents.Rows(e.RowIndex).Cells(4).Value = ok
                 End If
                 Me.Refresh()
 
@@ -412,8 +415,9 @@ Partial Public Class frmMain
 #End Region
 #Region "Relationships Grid (HS4)"
     Private Sub grdRelationshipsHs4_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdRelationshipsHs4.CellContentClick
-        If e.ColumnIndex = 3 Then
-            ' Column 1 holds the related ref, and column 3 is the link that jumps to it.
+        If e.ColumnIndex = 3 And e.RowIndex >= 0 Then
+            ' Column 1 holds the related ref, and column 3 is the link that jumps to it. Header
+            ' clicks have row index -1.
             Globals.CurrentDevRef = CInt(grdRelationshipsHs4.Rows(e.RowIndex).Cells(1).Value)
             DisplayDeviceInfo()
             ScrollToCurrentDevice()
@@ -431,7 +435,8 @@ Partial Public Class frmMain
         row = e.RowIndex
         col = e.ColumnIndex
 
-        If col = 0 Then
+        ' Header clicks have row index -1.
+        If col = 0 And row >= 0 Then
             strValue = dgvMiscHs4.Rows(row).Cells(2).Value.ToString
             ClipName = "Hs4Misc"
             CodeParm1 = strValue
@@ -563,7 +568,8 @@ Partial Public Class frmMain
 
                         value = CDbl(ControllerV4.GetPropertyByRef(DeviceRef, EProperty.Value))
                         ' This gives seven slots, 0 to 6, one per grid column in display order.
-                        ' Slot 3 (the previous value) stays empty the first time a ref is seen.
+                        ' Slot 3 (the previous value) stays empty the first time a ref is seen,
+                        ' and that first value counts as a change.
                         ReDim DeviceString(6)
                         If JsonValuesByRef.Keys.Contains(DeviceRef) Then
                             LastValue = JsonValuesByRef(DeviceRef)
@@ -575,6 +581,7 @@ Partial Public Class frmMain
 
                         Else
                             JsonValuesByRef.Add(DeviceRef, value)
+                            LastValue = Double.NaN
                         End If
 
                         If chkValueChangesOnly.Checked And value = LastValue Then Continue For

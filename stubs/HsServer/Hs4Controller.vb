@@ -67,6 +67,7 @@ Public Class Hs4Controller
 
     Public Function GetFeatureByRef(ref As Integer) As HsFeature Implements IHsController.GetFeatureByRef
         Dim rec As Record = Store.Find(ref)
+        If rec IsNot Nothing AndAlso CBool(rec.Text("Broken", "False")) Then Throw New InvalidOperationException("Feature " & ref & " cannot be read")
         Return If(rec Is Nothing, Nothing, TryCast(rec.Device, HsFeature))
     End Function
 

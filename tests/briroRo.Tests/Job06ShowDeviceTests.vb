@@ -1,7 +1,8 @@
 Public Class Job06ShowDeviceTests
     <Fact>
     Public Sub ClickingAFeatureFillsEveryTab()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun("Label=""Heat"" Image=""images/status/on.png""", "Label=""Heat"" Image=""images/status/missing.png"""),
+              run As New ProgramRun(Job01StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickDevice), 12)
             Assert.Empty(run.Dialogs())
@@ -29,6 +30,10 @@ Public Class Job06ShowDeviceTests
             Assert.Equal("DevRef: 10", run.Call(NameOf(Checks.Text), "lblDevReference"))
             Assert.Equal("2", run.Call(NameOf(Checks.Rows), "grdFeatures"))
             Assert.Empty(run.Dialogs())
+            run.Call(NameOf(Checks.ClickDevice), 22)
+            Assert.Empty(run.Dialogs())
+            Assert.Equal("Heat", run.Call(NameOf(Checks.Text), "lblLabel"))
+            Assert.Equal("(22) First Floor Hall Mode", run.Call(NameOf(Checks.Text), "lblCatCurrentDevice"))
         End Using
     End Sub
 End Class

@@ -40,6 +40,9 @@ Public Class Job13ChangeLogTests
             server.Edit("LastChange=""2026-12-01T07:00:00"">" & vbLf & "      <Control Value=""0"" Label=""Off""", "LastChange=""2026-12-02T07:00:00"">" & vbLf & "      <Control Value=""0"" Label=""Off""")
             Threading.Thread.Sleep(3000)
             Assert.Equal("21:>23 22:>0", run.Call(NameOf(Checks.Changes)))
+            run.Call(NameOf(Checks.SelectIndex), "cboChangesToDetect", 1)
+            server.Edit("Address=""ZW-40-2""", "Address=""ZW-40-3""")
+            run.WaitFor(NameOf(Checks.ChangesAre), "21:>23 22:>0 42:>0")
             Assert.Equal("/21", run.Call(NameOf(Checks.SelectedAndBlockedRefs)))
         End Using
     End Sub

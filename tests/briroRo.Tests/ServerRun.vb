@@ -8,11 +8,13 @@ Public NotInheritable Class ServerRun
     Private ReadOnly Server As Process
     Private ReadOnly Output As New List(Of String)
 
-    ''' <summary>Starts the server on the sample data, with text in it replaced by replacement.</summary>
-    Public Sub New(Optional text As String = "", Optional replacement As String = "")
+    ''' <summary>Starts the server on the sample data, with each text in it replaced by the replacement after it.</summary>
+    Public Sub New(ParamArray textsAndReplacements As String())
         Dim dir As String = Path.GetDirectoryName(New Uri(GetType(ServerRun).Assembly.CodeBase).LocalPath)
         File.Copy(Path.Combine(dir, "sample.xml"), DataFile)
-        Edit(text, replacement)
+        For i As Integer = 0 To textsAndReplacements.Length - 1 Step 2
+            Edit(textsAndReplacements(i), textsAndReplacements(i + 1))
+        Next
         Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "HsServer.exe") & """ """ & DataFile & """") With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         AddHandler Server.OutputDataReceived, Sub(s, e)
