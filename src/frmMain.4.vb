@@ -51,9 +51,9 @@ Partial Public Class frmMain
             End If
 
             ' This is Location2, Location and Name joined by single spaces, e.g. "Upstairs Bedroom
-            ' Lamp". The same text is the lookup key for DeviceStringByName before 208, the
-            ' tooltip of the root row at 639 and, through lblFullName, the Cats caption, so
-            ' changing its format changes all of them.
+            ' Lamp". The same text is the lookup key for DeviceStringByName on the String tab,
+            ' the tooltip of the root row on the Relationships tab and, through lblFullName, the
+            ' Cats caption, so changing its format changes all of them.
             fnLocation = dev.Location2(LegacyApplication) & " " & dev.Location(LegacyApplication) & " " & dev.Name(LegacyApplication)
             lblFullName.Text = fnLocation
 
@@ -102,8 +102,9 @@ Partial Public Class frmMain
             grdDeviceFieldsHs.Rows(10).Cells(2).Value = dev.Relationship(Nothing).ToString
             ' Two decimals are always shown, e.g. 37.5 becomes "37.50".
             grdDeviceFieldsHs.Rows(11).Cells(2).Value = Format(LegacyApplication.DeviceValueEx(DevRef), "0.00")
-            ' The status text is looked up with DeviceValue, while the graphic at 89 uses
-            ' DeviceValueEx. The Summary rows at 409 and 419 show both values side by side.
+            ' The status text is looked up with DeviceValue, while the graphic below uses
+            ' DeviceValueEx. The DeviceValue and DeviceValueEx rows of the Summary show both
+            ' values side by side.
             grdDeviceFieldsHs.Rows(12).Cells(2).Value = LegacyApplication.DeviceVSP_GetStatus(DevRef, LegacyApplication.DeviceValue(DevRef), ePairStatusControl.Status)
             grdDeviceFieldsHs.Rows(13).Cells(2).Value = LegacyApplication.DeviceVGP_GetGraphic(DevRef, LegacyApplication.DeviceValueEx(DevRef))
             grdDeviceFieldsHs.Rows(14).Cells(2).Value = LegacyApplication.DeviceString(DevRef)
@@ -242,7 +243,7 @@ Partial Public Class frmMain
 
             UpdateStringDisplay(srWork)
 
-            ' These reuse the CAPI status read at 102.
+            ' These reuse the CAPI status read for the Old School fields above.
             txtCAPIStatus.Text = CapiStat.Status.ToString
             txtCAPIValue.Text = CapiStat.Value.ToString
             'CAPI Grid
@@ -309,7 +310,7 @@ Partial Public Class frmMain
                     ' and 4 stay empty.
                     ReDim rowArray(7)
                     rowArray(1) = "Execute"
-                    ' Controls with no specified use get dashes here and the blank image at 284
+                    ' Controls with no specified use get dashes here and the blank image below
                     ' instead of the Execute text and copy icon.
                     If oCtl.ControlUse = Devices.Controls.EControlUse.NotSpecified Then
                         rowArray(7) = "--------"
@@ -375,7 +376,7 @@ Partial Public Class frmMain
                             Try
 
                                 imgSource = Image.FromStream(New MemoryStream(picClient.DownloadData(strURL)))
-                                ' Scaled to 25x25 to fit the 25-pixel row height set at 310.
+                                ' Scaled to 25x25 to fit the 25-pixel row height set above.
                                 imgDisplay = New Bitmap(imgSource, New Size(25, 25))
                                 imgSource.Dispose()
                                 grdStatusGraphics.Rows(grdStatusGraphics.Rows.Count - 1).Cells(5).Value = imgDisplay
@@ -433,8 +434,8 @@ Partial Public Class frmMain
                 strURL = BaseUrl & "/" & srImageName
                 strURL = strURL.Replace("\", "/")
 
-                ' As with the downloads at 158 and 324, a failed fetch or decode only blanks the
-                ' picture, and the rest of the display goes on.
+                ' As with the status image and status graphics downloads above, a failed fetch or
+                ' decode only blanks the picture, and the rest of the display goes on.
                 Try
                     imgSource = Image.FromStream(New MemoryStream(picClient.DownloadData(strURL)))
 
@@ -828,7 +829,7 @@ Partial Public Class frmMain
                 End If
 
                 ' A feature's first associated ref is taken as the root. For an empty set,
-                ' ElementAtOrDefault yields 0, and that ref is then checked at 746.
+                ' ElementAtOrDefault yields 0, and that ref is then checked as the root node below.
                 relationshipChildDevRef = hSDevice.AssociatedDevices.ElementAtOrDefault(0)
             Else
                 relationshipChildDevRef = DevRef
@@ -989,8 +990,9 @@ Partial Public Class frmMain
 
                     For i = 0 To oEDun.Count - 1
                         ' Each unnamed entry is guarded on its own, so one bad entry shows an
-                        ' error text and the rest are still listed. Named entries at 874 have no
+                        ' error text and the rest are still listed. Named entries above have no
                         ' such guard, and a failure there ends the display.
+
                         Try
                             s = GetPEDString(oEDun(i))
                         Catch ex As Exception
