@@ -21,10 +21,8 @@ Module Globals
     Friend WebControlHeight As Integer
     Friend dtDevices As System.Data.DataTable
     Friend dvDevices As System.Data.DataView
-    Friend HS4Host As HomeSeer.PluginSdk.IHsController
     Friend ControllerV4 As HomeSeer.PluginSdk.IHsController
     Friend LegacyApplication As HomeSeerAPI.IHSApplication
-    Friend HS3Host As HomeSeerAPI.IHSApplication
     Friend ApiVersion As Double
     Friend HsConnected As Boolean = False
     Friend colDevices As New Dictionary(Of Integer, String())

@@ -8,7 +8,7 @@ Imports HSCF.Communication.ScsServices.Client
 Imports HSCF.Communication.ScsServices.Service
 Imports HomeSeerAPI
 
-Imports briroRo.GlobalMethods
+Imports tenGlobalMethods
 
 Partial Public Class frmMain
     Inherits Form
@@ -60,8 +60,7 @@ Partial Public Class frmMain
         Try
             ' Reading APIVersion is the first call made through the proxy. If it throws, the
             ' connection is treated as failed.
-            Globals.HS3Host = HS3Client.ServiceProxy
-            Globals.LegacyApplication = Globals.HS3Host
+            Globals.LegacyApplication = HS3Client.ServiceProxy
             Globals.ApiVersion = Globals.LegacyApplication.APIVersion
         Catch ex As Exception
             Log("Exception retrieving hs object=" & ex.Message, False, ELogType.Info)
@@ -107,8 +106,7 @@ Partial Public Class frmMain
 
         '------------------------------------
         Try
-            Globals.HS4Host = HS4Client.ServiceProxy
-            Globals.ControllerV4 = Globals.HS4Host
+            Globals.ControllerV4 = HS4Client.ServiceProxy
             ' APIVersion is the first call through the HS4 proxy. An exception here means the
             ' connected service did not answer as an HS4 controller.
             Try
@@ -185,7 +183,7 @@ Partial Public Class frmMain
         Globals.MainFormInstance = Me
         lblFullName.Text = ""
         Globals.MainFormInstance.Hide()
-        Me.MinimumSize = New System.Drawing.Size(805, 485)
+        Me.MinimumSize = New System.Drawing.Size(Globals.MinFormWidth, 485)
         ' Created before any settings are applied, because the code below sizes, positions and
         ' fills this form.
         Globals.GridFormInstance = New frmGrid
