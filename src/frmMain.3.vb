@@ -22,9 +22,7 @@ Partial Public Class frmMain
         Dim sList$()
         sList = sResponse.Split(Convert.ToChar(","))
         sValue = sList(3).Substring(6)
-        Dim sReturn As String = sValue.Substring(0, sValue.Length)
-        Dim intReturn = CInt(sReturn)
-        Return intReturn
+        Return CInt(sValue)
 
     End Function
 
@@ -219,7 +217,7 @@ Partial Public Class frmMain
             ' For a device row, its features are also added, even when the filter hides them. This
             ' keeps features of visible devices in FilteredDeviceRefs.
             If DevRecord(5).ToString() = "DEVICE" Then
-                Dim dev As HsDevice = CType(ControllerV4.GetDeviceByRef(intDevRef), HsDevice)
+                Dim dev As HsDevice = ControllerV4.GetDeviceByRef(intDevRef)
                 For Each CDev As Integer In dev.AssociatedDevices
                     If Not FilteredDeviceRefs.Contains(CDev) Then FilteredDeviceRefs.Add(CDev)
                 Next CDev

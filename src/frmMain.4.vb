@@ -568,7 +568,7 @@ Partial Public Class frmMain
             rowArray(1) = "hs4.GetStatusControlForValue(@d,@v).GetLabelForValue(@v)"
             rowArray(1) = rowArray(1).Replace("@v", dVal.ToString)
             rowArray(1) = rowArray(1).Replace("@d", DevRef.ToString)
-            scNext = CType(ControllerV4.GetStatusControlForValue(DevRef, dVal), Devices.Controls.StatusControl)
+            scNext = ControllerV4.GetStatusControlForValue(DevRef, dVal)
 
 
             ' When the device has additional status data, it is passed as an array to
@@ -597,7 +597,7 @@ Partial Public Class frmMain
             rowArray(1) = "hs4.GetStatusGraphicForValue(@d,@v).GetLabelForValue(@v)"
             rowArray(1) = rowArray(1).Replace("@v", dVal.ToString)
             rowArray(1) = rowArray(1).Replace("@d", DevRef.ToString)
-            sgNext = CType(ControllerV4.GetStatusGraphicForValue(DevRef, dVal), Devices.StatusGraphic)
+            sgNext = ControllerV4.GetStatusGraphicForValue(DevRef, dVal)
             aryStrings = CType(ControllerV4.GetPropertyByRef(DevRef, EProperty.AdditionalStatusData), List(Of String))
             If IsNothing(sgNext) Then
                 tStrForThisSub = ""
@@ -750,13 +750,13 @@ Partial Public Class frmMain
                         grdRelationships.Rows.Add(rowArray)
                         grdRelationships.Rows(grdRelationships.Rows.Count - 1).Cells(2).ToolTipText = recDev.Location2(Nothing) & " " & recDev.Location(Nothing) & " " & recDev.Name(Nothing)
 
-                        Dim aryKids() As Integer = CType(LegacyApplication.GetDeviceByRef(parent), Scheduler.Classes.DeviceClass).AssociatedDevices(Nothing)
+                        Dim aryKids() As Integer = LegacyApplication.GetDeviceByRef(parent).AssociatedDevices(Nothing)
                         Log("Number of Children: " & aryKids.Count.ToString, True, ELogType.Info)
                         For Each iKid As Integer In aryKids
                             ReDim rowArray(3)
                             Try
 
-                                recDev = CType(LegacyApplication.GetDeviceByRef(iKid), Scheduler.Classes.DeviceClass)
+                                recDev = LegacyApplication.GetDeviceByRef(iKid)
                                 If Not IsNothing(recDev) Then
                                     rowArray(0) = recDev.Relationship(Nothing).ToString
                                     rowArray(1) = iKid.ToString
@@ -992,7 +992,6 @@ Partial Public Class frmMain
                         ' Each unnamed entry is guarded on its own, so one bad entry shows an
                         ' error text and the rest are still listed. Named entries above have no
                         ' such guard, and a failure there ends the display.
-
                         Try
                             s = GetPEDString(oEDun(i))
                         Catch ex As Exception

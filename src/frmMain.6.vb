@@ -42,7 +42,7 @@ Partial Public Class frmMain
         Dim DevFullName As String = (Location2 & " " & Location1 & " " & DeviceName).Trim
 
         If IsNothing(colDevices.Keys) Then Log("     For some reason, colDevices.Keys Is Nothing", False, ELogType.Info)
-        If Enumerable.Contains(colDevices.Keys, Dev.Ref) = False Then
+        If colDevices.Keys.Contains(Dev.Ref) = False Then
             'colDevices is keyed by Ref.  colDevices should contain all Refs that are either Device or Feature
             DevLine(0) = Location1
             DevLine(1) = Location2
@@ -51,7 +51,7 @@ Partial Public Class frmMain
             DevLine(4) = Address
             DevLine(5) = FullNames(0)
             DevLine(6) = pInterface
-            DevLine(7) = ApiType.ToString
+            DevLine(7) = ApiType
             DevLine(8) = FullNames(1)
 
             If DevRefIsRefDevice = True Then
@@ -72,9 +72,9 @@ Partial Public Class frmMain
         'collect Duplicate names as needed
         Dim FullNameWithUnderscore As String = FullNames(0) & "~" & FullNames(1)
 
-        If Enumerable.Contains(AllFullNames.Keys, FullNameWithUnderscore) Then
+        If AllFullNames.Keys.Contains(FullNameWithUnderscore) Then
             'DevRef with same name already exists
-            If Enumerable.Contains(DuplicateNames.Keys, FullNameWithUnderscore) Then
+            If DuplicateNames.Keys.Contains(FullNameWithUnderscore) Then
                 ' Refs build up as four-digit blocks. If refs 12, 45 and 78 share a full name,
                 ' AllFullNames holds "0012", and DuplicateNames goes from "00120045" to
                 ' "001200450078".

@@ -812,9 +812,9 @@ Partial Public Class frmMain
     Private Sub picLockWindows_Click(sender As Object, e As EventArgs) Handles picLockWindows.Click
         ' Locking also restores the grid window, so both windows start linked in a normal state.
         If My.Settings.WindowsLocked Then
-            My.Settings.WindowsLocked = Not True
+            My.Settings.WindowsLocked = False
         Else
-            My.Settings.WindowsLocked = Not False
+            My.Settings.WindowsLocked = True
             GridFormInstance.WindowState = FormWindowState.Normal
         End If
         My.Settings.Save()
