@@ -200,7 +200,7 @@ Partial Public Class frmMain
                     key = "CS " & ClipName
                     template = Code(key)
                 Case Else
-                    Log("UpdateClipboard My.Settings.Code invalid =" & My.Settings.Code.ToString, False, eLogType.Info)
+                    Log("UpdateClipboard My.Settings.Code invalid =" & My.Settings.Code.ToString, False, ELogType.Info)
                     Warning("UpdateClipboard My.Settings.Code invalid =" & My.Settings.Code.ToString)
                     WritingToClipBoard = False
                     Exit Sub
@@ -212,7 +212,7 @@ Partial Public Class frmMain
             ReDim template(0)
             template(0) = ""
             Warning(">>> Error, could not retrieve template: " & key)
-            Log("Could not retrieve template:" + key, False, eLogType.Info)
+            Log("Could not retrieve template:" + key, False, ELogType.Info)
         End Try
 
         For Each s As String In template
@@ -242,9 +242,9 @@ Partial Public Class frmMain
             ' times, 250 ms apart, if another process holds the clipboard.
             Clipboard.SetDataObject(CodeFinal, True, 3, 250)
             lblClipboard.Text = CodeFinal
-            Log("Clipboard set to: " & CodeFinal, True, eLogType.Info)
+            Log("Clipboard set to: " & CodeFinal, True, ELogType.Info)
         Catch ex As Exception
-            Log("Exception writing to ClipBoard: " + ex.Message, False, eLogType.Info)
+            Log("Exception writing to ClipBoard: " + ex.Message, False, ELogType.Info)
             Warning("Exception writing to ClipBoard: " + ex.Message)
         End Try
 
@@ -366,7 +366,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             InvalidValue = True
-            Log("Invalid Value entered while selecting Value from Range for CAPI Control: " & SelectValueform.cboValues.Text, False, eLogType.Info)
+            Log("Invalid Value entered while selecting Value from Range for CAPI Control: " & SelectValueform.cboValues.Text, False, ELogType.Info)
         End Try
 
         ' Unparsable or out-of-range input falls back to the first list entry, which is
@@ -529,7 +529,7 @@ Partial Public Class frmMain
                     Case 12
                         Miscstr = "VOICE_COMMAND_CONFIRM"
                     Case Else
-                        Log("picMisc_Click Case 0-12   Invalid value returned from GetMiscField: " & MiscF.ToString, False, eLogType.Info)
+                        Log("picMisc_Click Case 0-12   Invalid value returned from GetMiscField: " & MiscF.ToString, False, ELogType.Info)
                         Exit Sub
                 End Select
 
@@ -552,7 +552,7 @@ Partial Public Class frmMain
 
             Case Else
 
-                Log("picMisc_Click   Invalid value returned from GetMiscField: " & MiscF.ToString, False, eLogType.Info)
+                Log("picMisc_Click   Invalid value returned from GetMiscField: " & MiscF.ToString, False, ELogType.Info)
                 Exit Sub
 
         End Select
@@ -665,7 +665,7 @@ Partial Public Class frmMain
         Dim i As Integer
         Dim Connected As Boolean
 
-        Log("Attempting to connect to: " & (txtIpAddr.Text.Trim), False, eLogType.Info)
+        Log("Attempting to connect to: " & (txtIpAddr.Text.Trim), False, ELogType.Info)
 
         lblConnected.Text = "Connecting"
         Me.Refresh()
@@ -677,7 +677,7 @@ Partial Public Class frmMain
         Next
 
         If Not Connected Then
-            Log("Could not connect to HS4 and obtain HS3 hs object", False, eLogType.Info)
+            Log("Could not connect to HS4 and obtain HS3 hs object", False, ELogType.Info)
             txtConnectError.Show()
             Exit Sub
         Else
@@ -687,7 +687,7 @@ Partial Public Class frmMain
                 MsgBox("Successfully connected to HS, but Version " & ApiVersion.ToString & vbCrLf & vbCrLf _
                        & "Specify an IP Address of an HS4 system or use galteRel", , "briroRo")
                 txtConnectError.Show()
-                Log("Successfully Retrieved hs Object, but the HS Server is NOT HS4.  ApiVersion= " & ApiVersion.ToString, False, eLogType.Info)
+                Log("Successfully Retrieved hs Object, but the HS Server is NOT HS4.  ApiVersion= " & ApiVersion.ToString, False, ELogType.Info)
                 Exit Sub
             End If
         End If
@@ -699,22 +699,22 @@ Partial Public Class frmMain
         Next
 
         If Not Connected Then
-            Log("Could not connect to HS4 and obtain hs4 object", False, eLogType.Info)
+            Log("Could not connect to HS4 and obtain hs4 object", False, ELogType.Info)
             txtConnectError.Show()
             Exit Sub
         End If
 
         ' Both objects must exist before HsConnected is set.
         If IsNothing(LegacyApplication) Or IsNothing(ControllerV4) Then
-            Log("hs or hs4 is Nothing, connection failed.  ", False, eLogType.Info)
+            Log("hs or hs4 is Nothing, connection failed.  ", False, ELogType.Info)
             txtConnectError.Show()
             Exit Sub
         End If
 
-        ControllerV4.WriteLog(eLogType.Info, "Connected Successfully", "briroRo", "")
-        ControllerV4.WriteLog(eLogType.Info, "Debug file located at: " & DebugFile, "briroRo", "")
-        Log("HS4 connection successful", False, eLogType.Info)
-        Log("HS version: " & LegacyApplication.Version(), False, eLogType.Info)
+        ControllerV4.WriteLog(ELogType.Info, "Connected Successfully", "briroRo", "")
+        ControllerV4.WriteLog(ELogType.Info, "Debug file located at: " & DebugFile, "briroRo", "")
+        Log("HS4 connection successful", False, ELogType.Info)
+        Log("HS version: " & LegacyApplication.Version(), False, ELogType.Info)
 
         ' HsConnected is set only after every check above has passed.
         HsConnected = True
@@ -744,7 +744,7 @@ Partial Public Class frmMain
         lblConnected.Text = "Retrieving HS4 Devices"
         lblConnected.Refresh()
 
-        Log("Retrieving HS4 Devices", True, eLogType.Info)
+        Log("Retrieving HS4 Devices", True, ELogType.Info)
 
         prgLoadDevices.Minimum = 0
 
@@ -752,13 +752,13 @@ Partial Public Class frmMain
         AllFullNames.Clear()
         DuplicateNames.Clear()
 
-        Log("getting all HsDevices", True, eLogType.Info)
+        Log("getting all HsDevices", True, ELogType.Info)
 
         Try
             AllRefs = ControllerV4.GetAllRefs
         Catch ex As Exception
-            Log("Exception from hs4.GetAllRefs(): " & ex.Message, False, eLogType.Error)
-            Log("   Cannot Continue", False, eLogType.Error)
+            Log("Exception from hs4.GetAllRefs(): " & ex.Message, False, ELogType.Error)
+            Log("   Cannot Continue", False, ELogType.Error)
             End
         End Try
 
@@ -768,7 +768,7 @@ Partial Public Class frmMain
         Try
             dc4 = ControllerV4.GetAllDevices(True)
         Catch ex As Exception
-            Log("Exception retrieving all Device with Features (hs4,GetAllDevices(True)): " & ex.Message, False, eLogType.Warning)
+            Log("Exception retrieving all Device with Features (hs4,GetAllDevices(True)): " & ex.Message, False, ELogType.Warning)
         End Try
 
         ' An exception from GetAllDevices(True) leaves dc4 as the empty list it started as, so it
@@ -793,45 +793,45 @@ Partial Public Class frmMain
             Next
         Else
 
-            Log("Could not get all devices with their features due to HS4 bug, will use slower method", False, eLogType.Warning)
+            Log("Could not get all devices with their features due to HS4 bug, will use slower method", False, ELogType.Warning)
 
             Try
                 dc4 = ControllerV4.GetAllDevices(False)
             Catch ex As Exception
-                Log("Exception GetAllDevices(False):" & ex.Message, False, eLogType.Error)
+                Log("Exception GetAllDevices(False):" & ex.Message, False, ELogType.Error)
             End Try
 
             ' Last resort: each ref is fetched on its own, so one failing ref is logged and
             ' skipped instead of stopping the whole load.
             If dc4.Count < 1 Then
-                Log("Could not get all Devices, probably one or more defective Devices. Will try retrieving Devices individually (slow).", False, eLogType.Warning)
+                Log("Could not get all Devices, probably one or more defective Devices. Will try retrieving Devices individually (slow).", False, ELogType.Warning)
 
-                Log("    Number of entries in AllRefs= " & AllRefs.Count.ToString, False, eLogType.Info)
+                Log("    Number of entries in AllRefs= " & AllRefs.Count.ToString, False, ELogType.Info)
 
                 For Each i In AllRefs
                     Try
-                        Log("Getting DevRef= " & i.ToString, True, eLogType.Info)
+                        Log("Getting DevRef= " & i.ToString, True, ELogType.Info)
 
                         If ControllerV4.IsRefDevice(i) Then
-                            Log("Retrieving Device individually: " & i.ToString, True, eLogType.Info)
+                            Log("Retrieving Device individually: " & i.ToString, True, ELogType.Info)
                             Try
                                 hsdevice = ControllerV4.GetDeviceByRef(i)
                                 dc4.Add(hsdevice)
                             Catch ex As Exception
-                                Log("Exception retrieving DevRef " & i.ToString, False, eLogType.Error)
-                                Log("  Ex: " & ex.Message, False, eLogType.Error)
+                                Log("Exception retrieving DevRef " & i.ToString, False, ELogType.Error)
+                                Log("  Ex: " & ex.Message, False, ELogType.Error)
                             End Try
                         End If
 
                     Catch ex As Exception
-                        Log("Exception retrieving DevRef " & i.ToString, False, eLogType.Error)
-                        Log("  Ex: " & ex.Message, False, eLogType.Error)
+                        Log("Exception retrieving DevRef " & i.ToString, False, ELogType.Error)
+                        Log("  Ex: " & ex.Message, False, ELogType.Error)
                     End Try
                 Next i
 
             End If
 
-            Log("Total Number of Retrieved Devices = " & dc4.Count.ToString, False, eLogType.Info)
+            Log("Total Number of Retrieved Devices = " & dc4.Count.ToString, False, ELogType.Info)
 
             For Each dev As HsDevice In dc4
 
@@ -845,13 +845,13 @@ Partial Public Class frmMain
                         hsd4 = ControllerV4.GetFeatureByRef(i2)
                     Catch ex As Exception
                         hsd4 = Nothing
-                        Log("Exception retrieving Feature, Ref=" & i2.ToString & " for Device=" & dev.Ref.ToString & "  EX=" & ex.Message, False, eLogType.Error)
+                        Log("Exception retrieving Feature, Ref=" & i2.ToString & " for Device=" & dev.Ref.ToString & "  EX=" & ex.Message, False, ELogType.Error)
                     End Try
 
                     ' A feature that cannot be read is logged and left out of colDevices; its
                     ' parent device is still kept.
                     If hsd4 Is Nothing Then
-                        Log("Device " & dev.Ref.ToString & " points to Feature " & i2.ToString & " but Feature cannot be retrieved, and will be dropped.  Check HS Log.", False, eLogType.Error)
+                        Log("Device " & dev.Ref.ToString & " points to Feature " & i2.ToString & " but Feature cannot be retrieved, and will be dropped.  Check HS Log.", False, ELogType.Error)
                     Else
                         'Found Feature
                         Call AddHs4DeviceOrFeatureToCollection(hsd4)
@@ -863,7 +863,7 @@ Partial Public Class frmMain
 
         End If
 
-        Log(colDevices.Count.ToString & " Devices/Features retrieved (" & StartupStopWatch.ElapsedMilliseconds.ToString & " ms)", False, eLogType.Info)
+        Log(colDevices.Count.ToString & " Devices/Features retrieved (" & StartupStopWatch.ElapsedMilliseconds.ToString & " ms)", False, ELogType.Info)
 
         lblConnected.Text = "CONNECTED"
         prgLoadDevices.Hide()
