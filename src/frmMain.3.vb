@@ -77,14 +77,14 @@ Partial Public Class frmMain
     End Function
 
     Friend Function ExtractFromJson(InputJson As String) As String
-        Dim Ref As Integer
+        Dim ColonIndex As Integer
 
         Dim sResponse As String
         sResponse = InputJson
-        Ref = sResponse.IndexOf(Convert.ToChar(":"))
+        ColonIndex = sResponse.IndexOf(Convert.ToChar(":"))
         ' Everything up to and including the first colon is dropped, then quotes, spaces and
         ' closing braces are removed. For example {"devices":[],"count":84} becomes [],count:84.
-        sResponse = sResponse.Substring(Ref + 1)
+        sResponse = sResponse.Substring(ColonIndex + 1)
         sResponse = sResponse.Replace(Chr(34), "")
         sResponse = sResponse.Replace(" ", "")
         sResponse = sResponse.Replace("}", "")
@@ -198,7 +198,7 @@ Partial Public Class frmMain
         ' The saved widths are comma-separated integers. There must be no more entries than the
         ' grid has columns.
         sCols = My.Settings.DevicesGridColumnWidths.Split(Convert.ToChar(","))
-        Dim strWidth As String
+        Dim strDevRef As String
         Dim DevRecord As DataRow
         Dim intDevRef As Integer
         Dim Col As Integer
@@ -210,9 +210,9 @@ Partial Public Class frmMain
         FilteredDeviceRefs.Clear()
         For Each rowView As DataRowView In dvDevices
             DevRecord = rowView.Row
-            strWidth = DevRecord(3).ToString()
+            strDevRef = DevRecord(3).ToString()
             ' DevRef holds zero-padded text, for example "0042", which CInt turns back into 42.
-            intDevRef = CInt(strWidth)
+            intDevRef = CInt(strDevRef)
             If Not FilteredDeviceRefs.Contains(intDevRef) Then FilteredDeviceRefs.Add(intDevRef)
             ' For a device row, its features are also added, even when the filter hides them. This
             ' keeps features of visible devices in FilteredDeviceRefs.
@@ -230,7 +230,6 @@ Partial Public Class frmMain
         Dim strLine As String
         Dim strDirectoryName As String
         Dim strFileName As String
-        Dim strBinPosition As Integer
         Dim strFullFileName As String
 
         Dim intCodeSize As Integer = 0
@@ -239,7 +238,6 @@ Partial Public Class frmMain
         'create the code dictionary
 
         strDirectoryName = My.Application.Info.DirectoryPath
-        strBinPosition = strDirectoryName.IndexOf("bin")
         strFileName = "\Code.txt"
         strFullFileName = strDirectoryName & strFileName
         'load and process Code
@@ -274,14 +272,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Function LoadDevicesTable() As DataTable
-        Dim tParse As DataTable = New DataTable("Devices")
-        tParse.Columns.Add("Location2", GetType(System.String))
-        tParse.Columns.Add("Location1", GetType(System.String))
-        Dim NameColumn As DataColumn = tParse.Columns.Add("Name", GetType(System.String))
-        tParse.Columns.Add("DevRef", GetType(System.String))
-        tParse.Columns.Add("Address", GetType(System.String))
-        tParse.Columns.Add("IsFeature", GetType(System.String))
-        tParse.Columns.Add("Categories", GetType(System.String))
+        Dim tDevices As DataTable = New DataTable("Devices")
+        tDevices.Columns.Add("Location2", GetType(System.String))
+        tDevices.Columns.Add("Location1", GetType(System.String))
+        tDevices.Columns.Add("Name", GetType(System.String))
+        tDevices.Columns.Add("DevRef", GetType(System.String))
+        tDevices.Columns.Add("Address", GetType(System.String))
+        tDevices.Columns.Add("IsFeature", GetType(System.String))
+        tDevices.Columns.Add("Categories", GetType(System.String))
 
         ' Categories must be refreshed before the rows are built, because GetCategoriesFromRef
         ' reads the dictionary filled here.
@@ -306,11 +304,11 @@ Partial Public Class frmMain
             Else
                 strCategories = ""
             End If
-            tParse.Rows.Add(record.Value(1).Trim, record.Value(0).Trim, record.Value(2).Trim,
+            tDevices.Rows.Add(record.Value(1).Trim, record.Value(0).Trim, record.Value(2).Trim,
                             Format(CInt(record.Value(3)), "0000").Trim,
                             record.Value(4).Trim, record.Value(9).Trim, strCategories)
         Next
-        Return tParse
+        Return tDevices
     End Function
 
     Private Function GetCategoriesFromRef(DevRef As Integer) As String
@@ -595,8 +593,6 @@ Partial Public Class frmMain
     Friend Sub Log(Message As String, Optional Debug As Boolean = False, Optional HsLogType As ELogType = ELogType.Info)
 
         Dim sTimeStamped As String = StartupStopWatch.ElapsedMilliseconds.ToString() & " " & Message
-
-        Dim UseLogFile As Boolean = True
 
         ' Errors writing the debug file are swallowed so that logging can never throw into the
         ' caller. The on-screen list is still updated.

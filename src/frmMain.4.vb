@@ -405,7 +405,7 @@ Partial Public Class frmMain
 
             'Status Dashboard
             '-----------------------------------
-            Dim tStrForThisSub As String
+            Dim LabelForValue As String
             Dim sgNext As HomeSeer.PluginSdk.Devices.StatusGraphic
             Dim scNext As HomeSeer.PluginSdk.Devices.Controls.StatusControl
             Dim dValueForThisDevice As Double
@@ -576,16 +576,16 @@ Partial Public Class frmMain
             ' control leaves the cell empty.
             aryStrings = CType(ControllerV4.GetPropertyByRef(DevRef, EProperty.AdditionalStatusData), List(Of String))
             If IsNothing(scNext) Then
-                tStrForThisSub = ""
+                LabelForValue = ""
             Else
                 If IsNothing(aryStrings) Then
-                    tStrForThisSub = scNext.GetLabelForValue(dVal)
+                    LabelForValue = scNext.GetLabelForValue(dVal)
                 Else
-                    tStrForThisSub = scNext.GetLabelForValue(dVal, aryStrings.ToArray)
+                    LabelForValue = scNext.GetLabelForValue(dVal, aryStrings.ToArray)
                 End If
             End If
 
-            rowArray(2) = tStrForThisSub
+            rowArray(2) = LabelForValue
             rowArray(3) = "GetLabelFromStatusControl"
 
             grdSummary.Rows.Add(rowArray)
@@ -600,16 +600,16 @@ Partial Public Class frmMain
             sgNext = ControllerV4.GetStatusGraphicForValue(DevRef, dVal)
             aryStrings = CType(ControllerV4.GetPropertyByRef(DevRef, EProperty.AdditionalStatusData), List(Of String))
             If IsNothing(sgNext) Then
-                tStrForThisSub = ""
+                LabelForValue = ""
             Else
                 If IsNothing(aryStrings) Then
-                    tStrForThisSub = sgNext.GetLabelForValue(dVal)
+                    LabelForValue = sgNext.GetLabelForValue(dVal)
                 Else
-                    tStrForThisSub = sgNext.GetLabelForValue(dVal, aryStrings.ToArray)
+                    LabelForValue = sgNext.GetLabelForValue(dVal, aryStrings.ToArray)
                 End If
             End If
 
-            rowArray(2) = tStrForThisSub
+            rowArray(2) = LabelForValue
             rowArray(3) = "GetLabelFromStatusGraphic"
 
             grdSummary.Rows.Add(rowArray)

@@ -68,15 +68,15 @@ Partial Public Class frmMain
 
         Dim s As String
         Dim a As String()
-        Dim d4s As String
+        Dim DevCats As String
 
         lstCatDevCats.Items.Clear()
 
-        d4s = GetCategoriesFromRef(DevRef)
+        DevCats = GetCategoriesFromRef(DevRef)
         ' Splitting an empty string would yield one empty entry, so a device with no categories
         ' shows an empty list instead.
-        If d4s.Length > 0 Then
-            a = d4s.Split(Convert.ToChar(","))
+        If DevCats.Length > 0 Then
+            a = DevCats.Split(Convert.ToChar(","))
             For Each s In a
                 lstCatDevCats.Items.Add(s)
             Next

@@ -70,25 +70,25 @@ Partial Public Class frmMain
         End If
 
         'collect Duplicate names as needed
-        Dim FullNameWithUnderscore As String = FullNames(0) & "~" & FullNames(1)
+        Dim FullNameWithTilde As String = FullNames(0) & "~" & FullNames(1)
 
-        If AllFullNames.Keys.Contains(FullNameWithUnderscore) Then
+        If AllFullNames.Keys.Contains(FullNameWithTilde) Then
             'DevRef with same name already exists
-            If DuplicateNames.Keys.Contains(FullNameWithUnderscore) Then
+            If DuplicateNames.Keys.Contains(FullNameWithTilde) Then
                 ' Refs build up as four-digit blocks. If refs 12, 45 and 78 share a full name,
                 ' AllFullNames holds "0012", and DuplicateNames goes from "00120045" to
                 ' "001200450078".
-                DuplicateNames(FullNameWithUnderscore) = DuplicateNames(FullNameWithUnderscore) & Format(Dev.Ref, "0000")
+                DuplicateNames(FullNameWithTilde) = DuplicateNames(FullNameWithTilde) & Format(Dev.Ref, "0000")
             Else
                 ' The first duplicate seeds the entry with the ref already in AllFullNames, so
                 ' both refs are listed. Only this first clash is logged.
-                DuplicateNames.Add(FullNameWithUnderscore, AllFullNames(FullNameWithUnderscore) & Format(Dev.Ref, "0000"))
+                DuplicateNames.Add(FullNameWithTilde, AllFullNames(FullNameWithTilde) & Format(Dev.Ref, "0000"))
 
                 DevFullName = "DEVICE=" & FullNames(0) & "   FEATURE=" & FullNames(1)
                 Log("     Duplicate Device/Feature Name found: " & DevFullName & "   [" & Dev.Ref.ToString & "]", True, ELogType.Info)
             End If
         Else
-            AllFullNames.Add(FullNameWithUnderscore, Format(Dev.Ref, "0000"))
+            AllFullNames.Add(FullNameWithTilde, Format(Dev.Ref, "0000"))
         End If
 
     End Sub
