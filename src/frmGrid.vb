@@ -169,7 +169,7 @@ Public Class frmGrid
     Friend Sub ShowSelectedDeviceDialog()
         DeviceChangesForm.tabctrlSelectDeviceChangeOptions.SelectedIndex = 0
         DeviceChangesForm.btnClearBlockedDevices.Text = "Clear Selected Devices"
-        Dim dr As DialogResult = DeviceChangesForm.ShowDialog()
+        DeviceChangesForm.ShowDialog()
     End Sub
     ''' <summary>
     ''' Replaces the whole stored collection rather than appending, so the setting always mirrors

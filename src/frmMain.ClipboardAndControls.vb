@@ -298,8 +298,7 @@ Partial Public Class frmMain
                     CodeParm1 = grdCapi.Rows(RowIndex).Cells(3).Value.ToString
                     CodeParm2 = "cc.ControlValue = " & Range.ToString
                 Else
-                    Dim s As String = grdCapi.Rows(RowIndex).Cells(3).Value.ToString
-                    CodeParm1 = s.ToString
+                    CodeParm1 = grdCapi.Rows(RowIndex).Cells(3).Value.ToString
                     CodeParm2 = ""
                 End If
 
