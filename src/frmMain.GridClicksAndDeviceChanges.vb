@@ -449,16 +449,14 @@ Partial Public Class frmMain
 #End Region
 
     Private Sub cboChangesToDetect_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboChangesToDetect.SelectedIndexChanged
-        Dim CurrentJsonQueueString As String
-
         ' The timer is held while the mode changes, so that no tick runs between the switch and
         ' this query. The query's result is not used.
         tmrJson.Stop()
 
         Select Case cboChangesToDetect.SelectedIndex
-            Case 0
+            Case DeviceChangesMode.None
             Case Else
-                CurrentJsonQueueString = JsonCall(JsonUrl & "getdeviceschanged&devicechangeid=briroRo")
+                JsonCall(JsonUrl & "getdeviceschanged&devicechangeid=briroRo")
 
         End Select
         tmrJson.Start()
@@ -547,23 +545,23 @@ Partial Public Class frmMain
                     DeviceRef = CInt(JsonDevice)
 
                     ' This refresh runs before any filtering. So the displayed device stays
-                    ' current even in mode 0 and even when it is blocked.
+                    ' current even in mode None and even when it is blocked.
                     If Globals.CurrentDevRef = DeviceRef Then
                         ' This ensures the image and graphic displayed are up to date
                         DisplayDeviceInfo()
                     End If
 
-                    ' Mode 0 logs nothing, but the counters above still count. Blocked refs are
-                    ' skipped in every other mode. Mode 3 keeps only SelectedRefs, and mode 2
-                    ' keeps only FilteredDeviceRefs.
-                    If cboChangesToDetect.SelectedIndex = 0 Then
+                    ' Mode None logs nothing, but the counters above still count. Blocked refs are
+                    ' skipped in every other mode. SelectedDevices keeps only SelectedRefs, and
+                    ' FilteredDevices keeps only FilteredDeviceRefs.
+                    If cboChangesToDetect.SelectedIndex = DeviceChangesMode.None Then
                     Else
                         If BlockedRefs.Contains(DeviceRef) Then Continue For
-                        If cboChangesToDetect.SelectedIndex = 3 Then
+                        If cboChangesToDetect.SelectedIndex = DeviceChangesMode.SelectedDevices Then
                             If SelectedRefs.Contains(DeviceRef) = False Then Continue For
                         End If
 
-                        If cboChangesToDetect.SelectedIndex = 2 And Not FilteredDeviceRefs.Contains(DeviceRef) Then Continue For
+                        If cboChangesToDetect.SelectedIndex = DeviceChangesMode.FilteredDevices And Not FilteredDeviceRefs.Contains(DeviceRef) Then Continue For
                         Dev = ControllerV4.GetDeviceByRef(DeviceRef)
 
                         value = CDbl(ControllerV4.GetPropertyByRef(DeviceRef, EProperty.Value))

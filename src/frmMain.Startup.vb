@@ -508,7 +508,7 @@ Partial Public Class frmMain
         End Try
 
 
-        cboChangesToDetect.SelectedIndex = 0
+        cboChangesToDetect.SelectedIndex = DeviceChangesMode.None
         chkValueChangesOnly.Checked = My.Settings.ValueChangesOnly
 
         Globals.JsonUrl = Globals.BaseUrl & "/json?request="
