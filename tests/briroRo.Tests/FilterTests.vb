@@ -1,8 +1,8 @@
-Public Class Job03FilterTests
+Public Class FilterTests
     <Fact>
     Public Sub FiltersNarrowTheGridAndComeBackAtTheNextStart()
         Using server As New ServerRun
-            Dim home As String = ProgramRun.NewHome(Job01StartTests.Connected())
+            Dim home As String = ProgramRun.NewHome(StartTests.Connected())
             Using run As New ProgramRun(home)
                 run.WaitFor(NameOf(Checks.Started))
                 run.Call(NameOf(Checks.SetText), "txtSearch", "Motion")

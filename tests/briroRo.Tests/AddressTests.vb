@@ -1,4 +1,4 @@
-Public Class Job02AddressTests
+Public Class AddressTests
     <Fact>
     Public Sub TheTypedAddressIsSavedConnectEndsAndTheNextStartConnects()
         Dim addressBox, connectButton As String

@@ -1,8 +1,8 @@
-Public Class Job04SortTests
+Public Class SortTests
     <Fact>
     Public Sub AHeaderClickSortsTheGridAndTheSortComesBack()
         Using server As New ServerRun
-            Dim home As String = ProgramRun.NewHome(Job01StartTests.Connected())
+            Dim home As String = ProgramRun.NewHome(StartTests.Connected())
             Using run As New ProgramRun(home)
                 run.WaitFor(NameOf(Checks.Started))
                 run.Call(NameOf(Checks.ClickHeader), "grdDevices", 2)

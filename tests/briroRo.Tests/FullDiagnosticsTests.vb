@@ -1,10 +1,10 @@
-Public Class Job16FullDiagnosticsTests
+Public Class FullDiagnosticsTests
     <Fact>
     Public Sub DiagOnTheCommandLineChecksEveryRefAndWritesTheCsvOnTheDesktop()
         ' Feature 22 is listed by device 20 and, unreadable as a feature, by device 40 too.
         Using server As New ServerRun("Ref=""21"" Name=""Temperature""", "Ref=""21"" IsValueInvalid=""True"" Name=""Temperature""",
                                       "<Feature Ref=""41""", "<Feature Ref=""22"" Broken=""True"" /><Feature Ref=""41"""),
-              exe As New ExeRun(Job01StartTests.Connected(), "DIAG")
+              exe As New ExeRun(StartTests.Connected(), "DIAG")
             exe.WaitForLog("Diagnostic Mode selected from command line")
             exe.WaitForLog("DIAG Device Diagnostics Program Started", pressReturn:=True)
             exe.WaitForLog("DIAG Starting ...", pressReturn:=True)

@@ -1,4 +1,4 @@
-Public Class Job01StartTests
+Public Class StartTests
     <Fact>
     Public Sub WithoutAddressTheConnectTabShowsTheError()
         Using run As New ProgramRun(New Dictionary(Of String, String) From {{"IpAddr", ""}})

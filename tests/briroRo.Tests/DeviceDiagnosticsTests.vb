@@ -1,7 +1,7 @@
-Public Class Job15DeviceDiagnosticsTests
+Public Class DeviceDiagnosticsTests
     <Fact>
     Public Sub TheGridMenuReportsOnOneSelectedRow()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickMenu), "tsmDeviceDiagnostics")
             Assert.Equal({"Select a Single Row for Device Diagnostics"}, run.Dialogs())

@@ -1,7 +1,7 @@
-Public Class Job18DuplicateNameTests
+Public Class DuplicateNameTests
     <Fact>
     Public Sub RefsSharingAFullNameAreListedAndCopyingTheRefWarns()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             Assert.Equal("DEVICE=Ground Floor Garage Sensor   FEATURE=Ground Floor Garage Motion   [ 0041 0042 ]", run.Call(NameOf(Checks.Items), "lstDuplicateNames"))
             run.Call(NameOf(Checks.ClickDevice), 42)

@@ -1,7 +1,7 @@
-Public Class Job12EventTests
+Public Class EventTests
     <Fact>
     Public Sub EventsAreListedTriggeredAfterConfirmingAndEnabled()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             Assert.Equal("Night|Lights Off|00001|1|True|Trigger|Edit", run.Call(NameOf(Checks.Row), "grdEvents", 0))
             Assert.Equal("Day|Morning Heat|00002|2|False|Trigger|Edit", run.Call(NameOf(Checks.Row), "grdEvents", 1))

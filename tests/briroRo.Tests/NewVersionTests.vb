@@ -1,6 +1,6 @@
 Imports System.Net
 
-Public Class Job20NewVersionTests
+Public Class NewVersionTests
     <Fact>
     Public Sub ANewerVersionInTheVersionFileShowsTheButton()
         Using versions As New HttpListener
@@ -12,7 +12,7 @@ Public Class Job20NewVersionTests
                                          context.Response.OutputStream.Write(body, 0, body.Length)
                                          context.Response.Close()
                                      End Sub, Nothing)
-            Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+            Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
                 run.WaitFor(NameOf(Checks.Started))
                 Assert.Equal("True", run.Call(NameOf(Checks.Visible), "btnNewVersion"))
                 Assert.Equal("Version 9.9 is Available", run.Call(NameOf(Checks.Text), "btnNewVersion"))

@@ -1,8 +1,8 @@
-Public Class Job06ShowDeviceTests
+Public Class ShowDeviceTests
     <Fact>
     Public Sub ClickingAFeatureFillsEveryTab()
         Using server As New ServerRun("Label=""Heat"" Image=""images/status/on.png""", "Label=""Heat"" Image=""images/status/missing.png"""),
-              run As New ProgramRun(Job01StartTests.Connected())
+              run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickDevice), 12)
             Assert.Empty(run.Dialogs())

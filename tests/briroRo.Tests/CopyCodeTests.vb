@@ -1,7 +1,7 @@
-Public Class Job08CopyCodeTests
+Public Class CopyCodeTests
     <Fact>
     Public Sub ACopyIconPutsTheFilledSnippetOnTheClipboardInTheChosenLanguage()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickDevice), 12)
             run.Call(NameOf(Checks.Click), "picValue")
@@ -15,7 +15,7 @@ Public Class Job08CopyCodeTests
 
     <Fact>
     Public Sub ACodeSettingOtherThanVbOrCsWarnsAndCopiesNothing()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickDevice), 12)
             run.Call(NameOf(Checks.SetText), "lblClipboard", "")

@@ -1,7 +1,7 @@
-Public Class Job05SaveListTests
+Public Class SaveListTests
     <Fact>
     Public Sub SaveDeviceListingWritesTheGridAndEachAddressToHSdevicesCsv()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.SetCsvFolder), run.Home)
             run.Call(NameOf(Checks.Click), "btnSaveDevices")

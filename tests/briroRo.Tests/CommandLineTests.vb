@@ -1,7 +1,7 @@
-Public Class Job07CommandLineTests
+Public Class CommandLineTests
     <Fact>
     Public Sub ARefOnTheCommandLineOpensWithThatDeviceShown()
-        Using server As New ServerRun, run As New ExeRun(Job01StartTests.Connected(), "12")
+        Using server As New ServerRun, run As New ExeRun(StartTests.Connected(), "12")
             run.WaitForLog("briroRo Startup Complete")
             run.WaitForLog("DisplayDeviceInfo for: Ground Floor Living Room Dimmer")
             run.WaitForLog("DisplayDeviceInfo Complete")

@@ -1,7 +1,7 @@
-Public Class Job13ChangeLogTests
+Public Class ChangeLogTests
     <Fact>
     Public Sub ChangesOnTheServerAreLoggedAndTheShownDeviceFollows()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickDevice), 12)
             run.Call(NameOf(Checks.SelectIndex), "cboChangesToDetect", 1)
@@ -23,7 +23,7 @@ Public Class Job13ChangeLogTests
 
     <Fact>
     Public Sub TheModesLogOnlyTheirRefsAndSkipBlockedOnesAndUnchangedValuesWhenAsked()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.SelectIndex), "cboChangesToDetect", 1)
             server.Edit("Value=""21.5""", "Value=""23""")
@@ -49,7 +49,7 @@ Public Class Job13ChangeLogTests
 
     <Fact>
     Public Sub WithoutJsonTheTabSaysSoAndRefreshShows()
-        Using server As New ServerRun("gWebSvrPort=""10480""", ""), run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun("gWebSvrPort=""10480""", ""), run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ShowTab), "tabDeviceChanges")
             Assert.Equal("True", run.Call(NameOf(Checks.Visible), "lblJsonDisabled"))

@@ -1,7 +1,7 @@
-Public Class Job11CategoryTests
+Public Class CategoryTests
     <Fact>
     Public Sub CategoriesAreCreatedDeletedAndGivenAndRelievedOfDevices()
-        Using server As New ServerRun("<Ref>30</Ref>", "<Ref>10030</Ref>", "Device Ref=""30""", "Device Ref=""10030"""), run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun("<Ref>30</Ref>", "<Ref>10030</Ref>", "Device Ref=""30""", "Device Ref=""10030"""), run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickDevice), 20)
             run.Call(NameOf(Checks.Click), "btnCatAddCategory")

@@ -1,7 +1,7 @@
-Public Class Job09OperateTests
+Public Class OperateTests
     <Fact>
     Public Sub CapiAndStatusControlsChangeTheServerAndTheDisplayFollows()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             run.Call(NameOf(Checks.ClickDevice), 12)
             run.Call(NameOf(Checks.ClickCell), "grdCapi", 0, 1)

@@ -1,7 +1,7 @@
-Public Class Job21LogTests
+Public Class LogTests
     <Fact>
     Public Sub TheLogTabBlinksUntilViewedAndWarningsShowOnClick()
-        Using server As New ServerRun, run As New ProgramRun(Job01StartTests.Connected())
+        Using server As New ServerRun, run As New ProgramRun(StartTests.Connected())
             run.WaitFor(NameOf(Checks.Started))
             Assert.Contains("HS4 connection successful", run.Call(NameOf(Checks.LogItems)))
             Assert.Equal("Log", run.Call(NameOf(Checks.Text), "tabLog"))

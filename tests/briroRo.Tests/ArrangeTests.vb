@@ -1,8 +1,8 @@
-Public Class Job17ArrangeTests
+Public Class ArrangeTests
     <Fact>
     Public Sub TabOrderLockAndWindowPlacesAreKeptAcrossStarts()
         Using server As New ServerRun
-            Dim home As String = ProgramRun.NewHome(Job01StartTests.Connected())
+            Dim home As String = ProgramRun.NewHome(StartTests.Connected())
             Using run As New ProgramRun(home)
                 run.WaitFor(NameOf(Checks.Started))
                 run.Call(NameOf(Checks.ShowTab), "tabEvents")
